@@ -30,15 +30,15 @@ Partial Public Class frmMain
         ' Any exception while reading the entry shows "List Error" and no dialog opens. Val yields
         ' 0 for text that is not numeric.
         Try
-            If g_multi_packet.list_of_uid.id1(id).f_id1 Then servo_id = Val(g_multi_packet.list_of_uid.id1(id).id1)
-            If g_multi_packet.list_of_uid.id1(id).f_id2 Then node_id = Val(g_multi_packet.list_of_uid.id1(id).id2)
+            If g_multi_packet.list_of_uid.j(id).f_id1 Then servo_id = Val(g_multi_packet.list_of_uid.j(id).id1)
+            If g_multi_packet.list_of_uid.j(id).f_id2 Then node_id = Val(g_multi_packet.list_of_uid.j(id).id2)
             f = True
         Catch ex As Exception
             MsgBox("List Error")
         End Try
 
         If f Then
-            peer.Setup(g_multi_packet.list_of_uid.id1(id).uuid, servo_id, node_id)
+            peer.Setup(g_multi_packet.list_of_uid.j(id).uuid, servo_id, node_id)
             peer.ShowDialog()
         End If
         peer = Nothing

@@ -13,7 +13,6 @@ Imports Microsoft.VisualBasic.FileIO
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Const LCD_C_Ki As Integer = 18, LCD_C_Kd As Integer = 20, LCD_C_Kc As Integer = 22
 
     Private Sub timer_check_dpc_20_Tick(sender As Object, e As EventArgs) Handles timer_check_dpc_20.Tick
         ' WHO_ARE_YOU is sent only when g_dpc_version is 30 or above.

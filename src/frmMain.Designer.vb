@@ -457,7 +457,6 @@ Partial Class frmMain
         'XSerialPort
         '
         Me.XSerialPort.BaudRate = 115200
-        Me.XSerialPort.ParityReplace = CType(0, Byte)
         Me.XSerialPort.ReadBufferSize = 1024000
         Me.XSerialPort.ReadTimeout = 1
         Me.XSerialPort.WriteBufferSize = 1024

@@ -186,6 +186,40 @@ Partial Public Class frmMain
     Private Const LCD_W_Creg As String = "p"
     Private Const LCD_W_2Creg As String = "P"
 
+    ''' <summary>
+    ''' A register write: the command letter, the register address, then the value low byte first,
+    ''' two bytes for one register and four for two.
+    ''' </summary>
+    Private Function get_lcd_write(letter As String, addr As Integer, value As Long, n As Integer) As Byte()
+        Dim D(0 To n + 2 - 1) As Byte
+        D(0) = Asc(letter)
+        D(1) = addr And &HFF
+        For k As Integer = 0 To n - 1
+            D(2 + k) = (value >> (8 * k)) And &HFF
+        Next
+        Return D
+    End Function
+
+    Function get_lcd_write_c_reg(addr As Integer, value As Long) As Byte()
+        Return get_lcd_write(LCD_W_Creg, addr, value, 2)
+    End Function
+
+    Function get_lcd_write_c_2reg(addr As Integer, value As Long) As Byte()
+        Return get_lcd_write(LCD_W_2Creg, addr, value, 4)
+    End Function
+
+    Function get_lcd_write_v_2reg(addr As Integer, value As Long) As Byte()
+        Return get_lcd_write(LCD_W_2Vreg, addr, value, 4)
+    End Function
+
+    Function get_lcd_message(d() As Byte) As Byte()
+        Return get_lcd32_message(d)
+    End Function
+
+    Sub SendArray(A() As Byte)
+        serial_write(XSerialPort, A, 0, A.Length)
+    End Sub
+
 #End Region
 
 #Region "FW Update via Bootloader"

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Security.Cryptography
 
-Module modCANprotocol
+Public Module modCANprotocol
     Public Const USE_PROTOCOL_A_for_MULTI_PACKET As Boolean = True
     Public UID_Seek_Tree() As String
     Public UID_Seek_Tree_Magic() As Integer

@@ -162,7 +162,7 @@ Module modSearchUID
         Dim t As Date = Now()
 
         Do
-            g_dpc_can.Scan(frmMain.XSerialPort)
+            g_dpc_can.Scan(frmMain.XSerialPort, Nothing)
             Dim t2 As Date = Now()
             Dim ts As TimeSpan = t2 - t
             If ts.TotalMilliseconds >= msec Then Return

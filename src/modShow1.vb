@@ -2,7 +2,7 @@
 ''' Holds the settings, timing accumulators and outputs of one repeated motion cycle. Each call to
 ''' process advances it by one step.
 ''' </summary>
-Module modShow1
+Public Module modShow1
 
     '
     ' show 1 file

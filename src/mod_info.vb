@@ -1,4 +1,4 @@
-Module mod_info
+Public Module mod_info
     ' ========================================
     ' ==========  parse board INFO, ==========
     ' ==========   format?? ANSI??  ==========

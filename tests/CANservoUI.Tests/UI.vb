@@ -1,0 +1,63 @@
+Imports System.Collections.Concurrent
+Imports System.Runtime.ExceptionServices
+
+''' <summary>
+''' Runs test code on one long-lived thread, so that every test sees the same default form
+''' instances (My.Forms keeps one per thread) and the forms' timers tick while it waits.
+''' </summary>
+Public Module UI
+    Private ReadOnly work As New BlockingCollection(Of Action)
+    Private worker As Thread
+
+    Public Sub Run(body As Action)
+        SyncLock work
+            If worker Is Nothing Then
+                worker = New Thread(Sub()
+                                        For Each a In work.GetConsumingEnumerable()
+                                            a()
+                                        Next
+                                    End Sub)
+                worker.IsBackground = True
+                worker.SetApartmentState(ApartmentState.STA)
+                worker.Start()
+            End If
+        End SyncLock
+        Dim failure As ExceptionDispatchInfo = Nothing
+        Using done As New ManualResetEventSlim()
+            work.Add(Sub()
+                         Try
+                             body()
+                         Catch ex As Exception
+                             failure = ExceptionDispatchInfo.Capture(ex)
+                         Finally
+                             done.Set()
+                         End Try
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then failure.Throw()
+    End Sub
+
+    ''' <summary>
+    ''' Lets the forms' timers and events run for a while, or until the condition holds.
+    ''' </summary>
+    Public Function Pump(msec As Integer, Optional until As Func(Of Boolean) = Nothing) As Boolean
+        Dim t As Date = Now
+        Do
+            Application.DoEvents()
+            If until IsNot Nothing AndAlso until() Then Return True
+            Thread.Sleep(1)
+        Loop While (Now - t).TotalMilliseconds < msec
+        Return until IsNot Nothing AndAlso until()
+    End Function
+
+    ''' <summary>
+    ''' The main form as the program makes it, shown once.
+    ''' </summary>
+    Public Function Main() As frmMain
+        Dim f As frmMain = Global.CANservo_UI.My.MyProject.Forms.frmMain
+        If Not f.Visible Then f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+End Module
