@@ -203,6 +203,7 @@ Partial Public Class frmMain
         ' WinForms timer ticks run on the UI thread and cannot fire until Load returns, so
         ' settings are loaded before any tick uses them.
         Call WriteRead_Params(False)
+        load_param = True
 
         Call Update_Screen()
 

@@ -1,24 +1,5 @@
 Public Module modIni
 
-    ''' <summary>
-    ''' ANSI versions of the Win32 profile-string calls.
-    ''' </summary>
-    Public Declare Function GetPrivateProfileString Lib "kernel32" _
-        Alias "GetPrivateProfileStringA" _
-        (ByVal lpApplicationName As String, _
-         ByVal lpKeyName As String, _
-         ByVal lpDefault As String, _
-         ByVal lpReturnedString As String, _
-         ByVal nSize As Integer, _
-         ByVal lpFileName As String) As Long
-
-    Public Declare Function WritePrivateProfileString Lib "kernel32" _
-   Alias "WritePrivateProfileStringA" _
-   (ByVal lpApplicationName As String, _
-    ByVal lpKeyName As String, _
-    ByVal lpString As String, _
-    ByVal lpFileName As String) As Long
-
     Public f_custom_getset_enable As Boolean = False
 
     Public Function get_ini_file_path() As String
