@@ -1,5 +1,13 @@
 Partial Public Class frmMain
 
+    ''' <summary>
+    ''' The background receive path: every frame the adapter has passed on goes through the
+    ''' packet decoder (UID list, file requests, logs).
+    ''' </summary>
+    Private Sub timer_read_serial_fast_Tick(sender As Object, e As EventArgs) Handles timer_read_serial_fast.Tick
+        g_dpc_can.Scan(XSerialPort, g_multi_packet.list_of_uid)
+    End Sub
+
     Private Sub btnPeakCAN_Click(sender As Object, e As EventArgs) Handles btnPeakCAN.Click
         frmPeakCAN.Show()
         frmPeakCAN.BringToFront()

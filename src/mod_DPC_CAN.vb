@@ -170,7 +170,7 @@ Public Module mod_DPC_CAN
         '-------------------
         '-------------------
         Dim n_bytes_read As Integer = ser.BytesToRead
-        Dim s As String = ser.ReadExisting
+        Dim s As String = If(n_bytes_read > 0, ser.ReadExisting, "")
         Return (n_bytes_read > 0)
         '-------------------
 

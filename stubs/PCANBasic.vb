@@ -1,6 +1,8 @@
 ' Stand-in for PEAK's PCANBasic.dll (a Windows DLL) and its CAN-FD adapter (a device), neither of
 ' which can be had here: one virtual FD channel, PCAN_USBBUS1, that takes the frames written to it
-' and reports an empty receive queue when it holds nothing.
+' and reports an empty receive queue when it holds nothing. The simulated servo (SimServo) whose
+' settings file the environment variable SERVO names sits on its bus, at the channel's nominal
+' bit rate.
 Imports System.Text
 
 Public Enum TPCANStatus As UInt32
@@ -8,6 +10,7 @@ Public Enum TPCANStatus As UInt32
     PCAN_ERROR_QRCVEMPTY = &H20
     PCAN_ERROR_ILLHW = &H1400
     PCAN_ERROR_ILLPARAMTYPE = &H4000
+    PCAN_ERROR_ILLPARAMVAL = &H8000
     PCAN_ERROR_INITIALIZE = &H4000000
 End Enum
 
@@ -21,11 +24,26 @@ Public Class PCANBasic
 
     Private Shared f_init As Boolean = False
     Private Shared rx As New Queue(Of TPCANMsgFD)
+    Private Shared servo As SimServo
+    Private Shared kbps As Integer
 
     Public Shared Function InitializeFD(Channel As UInt16, BitrateFD As String) As TPCANStatus
         If Channel <> PCAN_USBBUS1 Then Return TPCANStatus.PCAN_ERROR_ILLHW
         SyncLock rx
             rx.Clear()
+            ' The nominal bit rate, from f_clock_mhz / (nom_brp * (1 + nom_tseg1 + nom_tseg2)).
+            Dim v As New Dictionary(Of String, Double)
+            For Each item As String In BitrateFD.Split(","c)
+                Dim kv() As String = item.Split("="c)
+                If kv.Length = 2 Then v(kv(0).Trim()) = Val(kv(1))
+            Next
+            Try
+                kbps = CInt(v("f_clock_mhz") * 1000 / (v("nom_brp") * (1 + v("nom_tseg1") + v("nom_tseg2"))))
+            Catch ex As KeyNotFoundException
+                Return TPCANStatus.PCAN_ERROR_ILLPARAMVAL
+            End Try
+            Dim settings As String = Environment.GetEnvironmentVariable("SERVO")
+            servo = If(settings <> "" AndAlso IO.File.Exists(settings), New SimServo(settings), Nothing)
             f_init = True
         End SyncLock
         Return TPCANStatus.PCAN_ERROR_OK
@@ -42,6 +60,21 @@ Public Class PCANBasic
 
     Public Shared Function WriteFD(Channel As UInt16, ByRef MessageBuffer As TPCANMsgFD) As TPCANStatus
         If Channel <> PCAN_USBBUS1 OrElse Not f_init Then Return TPCANStatus.PCAN_ERROR_INITIALIZE
+        If servo Is Nothing Then Return TPCANStatus.PCAN_ERROR_OK
+        Dim ext As Boolean = (MessageBuffer.MSGTYPE And TPCANMessageType.PCAN_MESSAGE_EXTENDED) <> 0
+        Dim lengths() As Integer = {0, 1, 2, 3, 4, 5, 6, 7, 8, 12, 16, 20, 24, 32, 48, 64}
+        Dim data() As Byte = MessageBuffer.DATA.Take(lengths(MessageBuffer.DLC)).ToArray()
+        SyncLock rx
+            For Each r As SimServo.Frame In servo.Receive(New SimServo.Frame(MessageBuffer.ID, ext, data), kbps)
+                Dim m As New TPCANMsgFD
+                m.ID = r.ID
+                m.MSGTYPE = If(r.Ext, TPCANMessageType.PCAN_MESSAGE_EXTENDED, TPCANMessageType.PCAN_MESSAGE_STANDARD)
+                m.DLC = CByte(r.Data.Length)
+                ReDim m.DATA(63)
+                r.Data.CopyTo(m.DATA, 0)
+                rx.Enqueue(m)
+            Next
+        End SyncLock
         Return TPCANStatus.PCAN_ERROR_OK
     End Function
 

@@ -44,16 +44,33 @@ Public Class BuildTests
     End Sub
 
     <Fact>
-    Public Sub Peak_ConnectsThroughItsWindow_AndAnEmptyQueueReadsNothing()
+    Public Sub Peak_ConnectsThroughItsWindow_AndItsScanFindsTheServo()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "peak-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Environment.SetEnvironmentVariable("SERVO", Adapter.ServoSettings(dir, "50=3", "62=21"))
         UI.Run(Sub()
                    Dim f As frmMain = UI.Main()
                    f.btnPeakCAN.Visible = True   ' as [DEVICE] PEAK-CAN-FD shows it
                    f.btnPeakCAN.PerformClick()
                    Dim p As frmPeakCAN = Global.CANservo_UI.My.MyProject.Forms.frmPeakCAN
+                   UI.OnDialog(Of frmPeakBaudrate)(Sub(d)
+                                                       d.rb_60.Checked = True
+                                                       d.rb_500.Checked = True
+                                                       d.rb_2M.Checked = True
+                                                       d.btn_ok.PerformClick()
+                                                   End Sub)
+                   p.btn_baudrate.PerformClick()
+                   Assert.Equal("500, 2000", p.lbl_baudrate.Text)
                    p.btn_connect.PerformClick()
                    Try
                        Assert.True(g_ok_peak)
                        Assert.Null(frmPeakCAN.read_packet())
+                       f.btn_Scan.PerformClick()
+                       Assert.Equal(1, f.ListServo.Items.Count)
+                       Dim row = f.ListServo.Items(0).SubItems
+                       Assert.Equal("CAN 2.0A", row(s_list_all.index_of_protocol).Text)
+                       Assert.Equal("3", row(s_list_all.index_of_servo_id).Text)
+                       Assert.Equal("21", row(s_list_all.index_of_node_id).Text)
                    Finally
                        p.btn_disconnect.PerformClick()
                        p.Close()

@@ -52,6 +52,22 @@ Public Module UI
     End Function
 
     ''' <summary>
+    ''' Acts on the next window of type T once it shows: a modal dialog runs its own message loop, so
+    ''' the test answers it from a timer.
+    ''' </summary>
+    Public Sub OnDialog(Of T As Form)(act As Action(Of T))
+        Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                   If d IsNot Nothing AndAlso d.Visible Then
+                                       timer.Dispose()
+                                       act(d)
+                                   End If
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>
     ''' The main form as the program makes it, shown once.
     ''' </summary>
     Public Function Main() As frmMain

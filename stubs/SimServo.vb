@@ -1,0 +1,194 @@
+' Stand-in for a servo on the CAN bus, a device that can't be had here; both adapter stand-ins
+' (the serial adapter program and the PCANBasic channel) put one of these on their bus. It keeps a
+' register table (one UShort an address) preset from a small settings file, answers the requests
+' the program sends on its own protocol, speed and node ID, and keeps its flash copy in a file, so
+' that a saved value survives a reset and a restart.
+Imports System.IO
+
+Public Class SimServo
+    Public Class Frame
+        Public ID As UInteger
+        Public Ext As Boolean
+        Public Data() As Byte
+        Public Sub New(id As UInteger, ext As Boolean, data() As Byte)
+            Me.ID = id : Me.Ext = ext : Me.Data = data
+        End Sub
+    End Class
+
+    Public Const REG_SERVO_ID As Integer = 50
+    Public Const REG_CAN_SPEED As Integer = 56
+    Public Const REG_NODE_ID As Integer = 62
+    Public Const REG_RESET As Integer = 70
+    Public Const REG_PROTOCOL As Integer = 106
+    Public Const REG_DEFAULTS As Integer = 110
+    Public Const REG_SAVE As Integer = 112
+    Public Const REG_UNLOCK As Integer = 114
+    Public Const REG_WINDOW As Integer = 248
+    Public Const DRONECAN_REQUEST_ID As UInteger = &H3F200UI
+    Public Const DRONECAN_REPLY_ID As UInteger = &H3F300UI
+    Public Shared ReadOnly Speeds() As Integer = {1000, 800, 750, 500, 400, 250, 200, 150, 125}
+
+    Public Reg(1023) As UShort
+    Private flash(1023) As UShort
+    Private factory(1023) As UShort
+    Private window As New Dictionary(Of Integer, Byte)
+    Private flash_file As String
+
+    ' What the servo goes by until its next reset: a protocol or ID written and saved takes effect
+    ' at the reset, as on the device.
+    Public Protocol As Integer
+    Public SpeedKbps As Integer
+    Public NodeID As UInteger
+    Public ServoID As Byte
+
+    ''' <summary>
+    ''' The settings file holds lines "address=value" for the registers and "window.XXXX=byte" for
+    ''' the bytes read through register 248 (XXXX in hex); ';' starts a comment. The flash copy
+    ''' lives beside it, in the same name with ".flash".
+    ''' </summary>
+    Public Sub New(settings_file As String)
+        For Each raw As String In File.ReadAllLines(settings_file)
+            Dim line As String = raw.Split(";"c)(0).Trim()
+            Dim p As Integer = line.IndexOf("="c)
+            If p <= 0 Then Continue For
+            Dim key As String = line.Substring(0, p).Trim().ToLowerInvariant()
+            Dim value As String = line.Substring(p + 1).Trim()
+            If key.StartsWith("window.") Then
+                window(Convert.ToInt32(key.Substring(7), 16)) = CByte(Number(value))
+            Else
+                factory(CInt(key)) = CUShort(Number(value) And &HFFFF)
+            End If
+        Next
+        flash = CType(factory.Clone(), UShort())
+        flash_file = settings_file & ".flash"
+        If File.Exists(flash_file) Then
+            Dim lines() As String = File.ReadAllLines(flash_file)
+            Words(lines(0), flash)
+            Words(lines(1), factory)
+        End If
+        Reset()
+    End Sub
+
+    Private Shared Function Number(s As String) As Long
+        If s.StartsWith("0x", StringComparison.OrdinalIgnoreCase) Then Return Convert.ToInt64(s.Substring(2), 16)
+        Return CLng(s)
+    End Function
+
+    Private Shared Sub Words(line As String, table() As UShort)
+        Dim w() As String = line.Split(" "c)
+        For i As Integer = 0 To table.Length - 1
+            table(i) = Convert.ToUInt16(w(i), 16)
+        Next
+    End Sub
+
+    Private Sub Keep()
+        Dim f As String = String.Join(" ", flash.Select(Function(v) v.ToString("X4")))
+        Dim d As String = String.Join(" ", factory.Select(Function(v) v.ToString("X4")))
+        File.WriteAllLines(flash_file, {f, d})
+    End Sub
+
+    ''' <summary>
+    ''' A restart: the registers come back from flash, and the servo takes its protocol, speed and
+    ''' IDs from them.
+    ''' </summary>
+    Public Sub Reset()
+        Reg = CType(flash.Clone(), UShort())
+        Protocol = Reg(REG_PROTOCOL)
+        SpeedKbps = Speeds(Math.Min(CInt(Reg(REG_CAN_SPEED)), Speeds.Length - 1))
+        NodeID = Reg(REG_NODE_ID)
+        ServoID = CByte(Reg(REG_SERVO_ID) And &HFF)
+    End Sub
+
+    ''' <summary>
+    ''' A register write; reset, save and defaults are commands, kept in no register.
+    ''' </summary>
+    Public Sub Write(addr As Integer, value As UShort)
+        Select Case addr
+            Case REG_RESET
+                If value = 1 Then Reset()
+            Case REG_SAVE
+                If value = &HFFFF Then
+                    flash = CType(Reg.Clone(), UShort())
+                    Keep()
+                ElseIf value = &HF0F AndAlso Reg(REG_UNLOCK) = 20052 Then
+                    flash = CType(Reg.Clone(), UShort())
+                    factory = CType(Reg.Clone(), UShort())
+                    Keep()
+                End If
+            Case REG_DEFAULTS
+                If value = &HF0F Then
+                    Reg = CType(factory.Clone(), UShort())
+                    flash = CType(factory.Clone(), UShort())
+                    Keep()
+                End If
+            Case Else
+                Reg(addr) = value
+        End Select
+    End Sub
+
+    Public Function Read(addr As Integer) As UShort
+        If addr = REG_WINDOW Then
+            ' The byte at the address written last to 248, with its complement above it.
+            Dim b As Byte = 0
+            window.TryGetValue(Reg(REG_WINDOW), b)
+            Return CUShort(((Not b And &HFF) << 8) Or b)
+        End If
+        Return Reg(addr)
+    End Function
+
+    Private Function ForMe(sid As Integer) As Boolean
+        Return sid = 0 OrElse sid = ServoID
+    End Function
+
+    Private Shared Function Sum(d() As Byte, first As Integer, last As Integer) As Byte
+        Dim s As Integer = 0
+        For i As Integer = first To last
+            s += d(i)
+        Next
+        Return CByte(s And &HFF)
+    End Function
+
+    ''' <summary>
+    ''' One frame from the bus at the given bit rate; gives back the frames the servo answers with.
+    ''' </summary>
+    Public Function Receive(f As Frame, kbps As Integer) As List(Of Frame)
+        Dim replies As New List(Of Frame)
+        If kbps <> SpeedKbps Then Return replies
+        Dim d() As Byte = f.Data
+        If Protocol = 2 Then
+            ' DroneCAN: requests on one extended ID, "sid addr L H tail"; bit 7 of sid asks a read.
+            If f.Ext AndAlso f.ID = DRONECAN_REQUEST_ID AndAlso d.Length = 5 AndAlso ForMe(d(0) And &H7F) Then
+                If (d(0) And &H80) <> 0 Then
+                    Dim v As UShort = Read(d(1))
+                    replies.Add(New Frame(DRONECAN_REPLY_ID Or (NodeID And &H7FUI), True, {ServoID, d(1), CByte(v And &HFF), CByte(v >> 8)}))
+                Else
+                    Write(d(1), CUShort(d(2) Or (CInt(d(3)) << 8)))
+                End If
+            End If
+            Return replies
+        End If
+        If f.Ext <> (Protocol = 1) OrElse (f.ID <> 0 AndAlso f.ID <> NodeID) OrElse d.Length < 4 Then Return replies
+        If Not ForMe(d(1)) Then Return replies
+        Dim reply_id As UInteger = NodeID + 1UI
+        Select Case d(0)
+            Case &H96
+                If d.Length = 5 AndAlso d(3) = 0 AndAlso d(4) = Sum(d, 1, 3) Then
+                    Dim v As UShort = Read(d(2))
+                    Dim r() As Byte = {&H69, ServoID, d(2), 2, CByte(v And &HFF), CByte(v >> 8), 0}
+                    r(6) = Sum(r, 1, 5)
+                    replies.Add(New Frame(reply_id, f.Ext, r))
+                ElseIf d.Length = 7 AndAlso d(3) = 2 AndAlso d(6) = Sum(d, 1, 5) Then
+                    Write(d(2), CUShort(d(4) Or (CInt(d(5)) << 8)))
+                End If
+            Case &H52 ' "R": two registers, answered by "V"
+                Dim v1 As UShort = Read(d(2)), v2 As UShort = Read(d(3))
+                replies.Add(New Frame(reply_id, f.Ext, {&H56, ServoID, d(2), CByte(v1 And &HFF), CByte(v1 >> 8), d(3), CByte(v2 And &HFF), CByte(v2 >> 8)}))
+            Case &H57 ' "W": two registers
+                If d.Length = 8 Then
+                    Write(d(2), CUShort(d(3) Or (CInt(d(4)) << 8)))
+                    Write(d(5), CUShort(d(6) Or (CInt(d(7)) << 8)))
+                End If
+        End Select
+        Return replies
+    End Function
+End Class

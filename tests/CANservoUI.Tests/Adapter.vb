@@ -1,0 +1,57 @@
+Imports System.IO
+
+''' <summary>
+''' The serial-adapter stand-in, started by a test in a folder of its own with a servo made from
+''' stubs/servo.ini and the changes the test asks for.
+''' </summary>
+Public Class Adapter
+    Implements IDisposable
+
+    Public ReadOnly Dir As String
+    Public ReadOnly Settings As String
+
+    Public Shared Function Root() As String
+        Dim d As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not File.Exists(Path.Combine(d, "stubs", "adapter"))
+            d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
+        End While
+        Return d
+    End Function
+
+    ''' <summary>
+    ''' A servo settings file in a new folder: stubs/servo.ini with the given lines added after it,
+    ''' so they win.
+    ''' </summary>
+    Public Shared Function ServoSettings(dir As String, ParamArray changes() As String) As String
+        Dim f As String = Path.Combine(dir, "servo.ini")
+        File.WriteAllText(f, File.ReadAllText(Path.Combine(Root(), "stubs", "servo.ini")) & vbLf & String.Join(vbLf, changes) & vbLf)
+        Return f
+    End Function
+
+    Public Sub New(ParamArray changes() As String)
+        Dir = Path.Combine(Path.GetTempPath(), "adapter-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Dir)
+        Settings = ServoSettings(Dir, changes)
+        Shell("--start """ & Dir & """ """ & Settings & """")
+    End Sub
+
+    Private Shared Sub Shell(args As String)
+        Using p As Process = Process.Start(New ProcessStartInfo("sh", """" & Path.Combine(Root(), "stubs", "adapter") & """ " & args) With {.UseShellExecute = False})
+            p.WaitForExit()
+        End Using
+    End Sub
+
+    Public ReadOnly Property Port As String
+        Get
+            Return Path.Combine(Dir, "COM5")
+        End Get
+    End Property
+
+    Public Function Log() As String
+        Return File.ReadAllText(Path.Combine(Dir, "adapter.log"))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Shell("--stop """ & Dir & """")
+    End Sub
+End Class
