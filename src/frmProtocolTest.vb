@@ -15,6 +15,14 @@ Public Class frmProtocolTest
                      ByVal servo_id As Long,
                      ByVal node_id As Long,
                      ByVal run_mode As Integer)
+        ' The ID fields start at the servo the form is opened for; a value out of a field's range
+        ' leaves that field as it is.
+        Try
+            num_can_mode.Value = protocol
+            num_id1.Value = servo_id
+            num_id2.Value = node_id
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub Update_Screen()

@@ -24,6 +24,8 @@ Public Class SimServo
     Public Const REG_SAVE As Integer = 112
     Public Const REG_UNLOCK As Integer = 114
     Public Const REG_WINDOW As Integer = 248
+    Public Const LONG_REQUEST_ID As UInteger = 2046
+    Public Const LONG_REPLY_ID As UInteger = 2047
     Public Const DRONECAN_REQUEST_ID As UInteger = &H3F200UI
     Public Const DRONECAN_REPLY_ID As UInteger = &H3F300UI
     Public Shared ReadOnly Speeds() As Integer = {1000, 800, 750, 500, 400, 250, 200, 150, 125}
@@ -33,6 +35,10 @@ Public Class SimServo
     Private factory(1023) As UShort
     Private window As New Dictionary(Of Integer, Byte)
     Private flash_file As String
+    Public UID(15) As Byte
+    Private rx_long As New List(Of Byte)
+    Private rx_frames As Integer
+    Private tx_seq As Integer
 
     ' What the servo goes by until its next reset: a protocol or ID written and saved takes effect
     ' at the reset, as on the device.
@@ -42,9 +48,9 @@ Public Class SimServo
     Public ServoID As Byte
 
     ''' <summary>
-    ''' The settings file holds lines "address=value" for the registers and "window.XXXX=byte" for
-    ''' the bytes read through register 248 (XXXX in hex); ';' starts a comment. The flash copy
-    ''' lives beside it, in the same name with ".flash".
+    ''' The settings file holds lines "address=value" for the registers, "window.XXXX=byte" for
+    ''' the bytes read through register 248 (XXXX in hex) and "uid=" with the 16 bytes of the UID in
+    ''' hex; ';' starts a comment. The flash copy lives beside it, in the same name with ".flash".
     ''' </summary>
     Public Sub New(settings_file As String)
         For Each raw As String In File.ReadAllLines(settings_file)
@@ -53,7 +59,9 @@ Public Class SimServo
             If p <= 0 Then Continue For
             Dim key As String = line.Substring(0, p).Trim().ToLowerInvariant()
             Dim value As String = line.Substring(p + 1).Trim()
-            If key.StartsWith("window.") Then
+            If key = "uid" Then
+                UID = value.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) Convert.ToByte(x, 16)).ToArray()
+            ElseIf key.StartsWith("window.") Then
                 window(Convert.ToInt32(key.Substring(7), 16)) = CByte(Number(value))
             Else
                 factory(CInt(key)) = CUShort(Number(value) And &HFFFF)
@@ -155,6 +163,11 @@ Public Class SimServo
         Dim replies As New List(Of Frame)
         If kbps <> SpeedKbps Then Return replies
         Dim d() As Byte = f.Data
+        If Not f.Ext AndAlso f.ID = LONG_REQUEST_ID Then
+            Dim msg As List(Of Byte) = LongFrame(d)
+            If msg IsNot Nothing Then LongCommand(msg, replies)
+            Return replies
+        End If
         If Protocol = 2 Then
             ' DroneCAN: requests on one extended ID, "sid addr L H tail"; bit 7 of sid asks a read.
             If f.Ext AndAlso f.ID = DRONECAN_REQUEST_ID AndAlso d.Length = 5 AndAlso ForMe(d(0) And &H7F) Then
@@ -191,4 +204,75 @@ Public Class SimServo
         End Select
         Return replies
     End Function
+
+    ''' <summary>
+    ''' One frame of a long message: data, then a control byte (bit 7 first frame, bit 6 last).
+    ''' Gives the whole message once its last frame is in; one of several frames ends in a CRC16
+    ''' of the message, low byte first.
+    ''' </summary>
+    Private Function LongFrame(d() As Byte) As List(Of Byte)
+        If d.Length < 1 Then Return Nothing
+        Dim ctrl As Byte = d(d.Length - 1)
+        If (ctrl And &H80) <> 0 Then rx_long.Clear() : rx_frames = 0
+        rx_long.AddRange(d.Take(d.Length - 1))
+        rx_frames += 1
+        If (ctrl And &H40) = 0 Then Return Nothing
+        Dim msg As New List(Of Byte)(rx_long)
+        If rx_frames > 1 Then
+            If msg.Count < 2 Then Return Nothing
+            Dim crc As UShort = New Crc16().crc16_array(&HFFFFUS, msg.ToArray(), 0, msg.Count - 2)
+            If crc <> msg(msg.Count - 2) + msg(msg.Count - 1) * 256 Then Return Nothing
+            msg.RemoveRange(msg.Count - 2, 2)
+        End If
+        Return msg
+    End Function
+
+    ''' <summary>
+    ''' A long message back to the program on ID 2047: 7 data bytes and a control byte a frame,
+    ''' the toggle set in the first, a CRC16 after the data when it takes more than one frame.
+    ''' </summary>
+    Private Sub LongReply(msg As List(Of Byte), replies As List(Of Frame))
+        Dim data As New List(Of Byte)(msg)
+        If data.Count > 7 Then
+            Dim crc As UShort = New Crc16().crc16_array(&HFFFFUS, data.ToArray(), 0, data.Count)
+            data.Add(CByte(crc And &HFF)) : data.Add(CByte(crc >> 8))
+        End If
+        Dim toggle As Boolean = True
+        For i As Integer = 0 To data.Count - 1 Step 7
+            Dim n As Integer = Math.Min(7, data.Count - i)
+            Dim ctrl As Integer = tx_seq Or If(toggle, &H20, 0) Or If(i = 0, &H80, 0) Or If(i + n = data.Count, &H40, 0)
+            replies.Add(New Frame(LONG_REPLY_ID, False, data.Skip(i).Take(n).Concat({CByte(ctrl)}).ToArray()))
+            toggle = Not toggle
+        Next
+        tx_seq = (tx_seq + 1) And &H1F
+    End Sub
+
+    Private Shared Function Starts(msg As List(Of Byte), cmd As String) As Boolean
+        Return msg.Count >= cmd.Length AndAlso Text.Encoding.ASCII.GetString(msg.Take(cmd.Length).ToArray()) = cmd
+    End Function
+
+    Private Function SameUID(msg As List(Of Byte), at As Integer) As Boolean
+        Return msg.Count >= at + 16 AndAlso msg.Skip(at).Take(16).SequenceEqual(UID)
+    End Function
+
+    Private Sub LongCommand(msg As List(Of Byte), replies As List(Of Frame))
+        Dim r As New List(Of Byte)
+        If Starts(msg, "ZUgK") AndAlso msg.Count >= 5 Then
+            ' UID seek: a servo whose UID starts with the prefix tells its next 4 bytes.
+            Dim prefix As List(Of Byte) = msg.Skip(5).ToList()
+            If prefix.Count <= 12 AndAlso prefix.SequenceEqual(UID.Take(prefix.Count)) Then
+                r.AddRange(Text.Encoding.ASCII.GetBytes("K")) : r.Add(msg(4))
+                r.AddRange(UID.Skip(prefix.Count).Take(4))
+            End If
+        ElseIf Starts(msg, "ZUr2") AndAlso msg.Count = 24 AndAlso SameUID(msg, 4) Then
+            ' Two registers of the servo with this UID: "ZUv2", the UID, address and value twice.
+            r.AddRange(Text.Encoding.ASCII.GetBytes("ZUv2")) : r.AddRange(UID)
+            For Each at As Integer In {20, 22}
+                Dim a As Integer = msg(at) + msg(at + 1) * 256
+                Dim v As UShort = Read(a)
+                r.AddRange({msg(at), msg(at + 1), CByte(v And &HFF), CByte(v >> 8)})
+            Next
+        End If
+        If r.Count > 0 Then LongReply(r, replies)
+    End Sub
 End Class

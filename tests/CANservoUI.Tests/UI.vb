@@ -76,4 +76,21 @@ Public Module UI
         Application.DoEvents()
         Return f
     End Function
+
+    ''' <summary>
+    ''' The log window's text, with everything logged so far shown.
+    ''' </summary>
+    Public Function LogText() As String
+        Dim l As frmLog = Global.CANservo_UI.My.MyProject.Forms.frmLog
+        If Not l.Visible Then l.Show()
+        l.Update1()
+        Return l.txt_log.Text
+    End Function
+
+    ''' <summary>
+    ''' Double-clicks a control, as the user does on a list row.
+    ''' </summary>
+    Public Sub DoubleClick(c As Control)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
 End Module

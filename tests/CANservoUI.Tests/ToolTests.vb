@@ -1,0 +1,148 @@
+''' <summary>
+''' frmMain's UID search and seek, its test tools and the windows it opens, against the
+''' serial-adapter stand-in.
+''' </summary>
+Public Class ToolTests
+    Private Const UID As String = "3A 10 5C 22 9E 01 47 B3 00 24 61 7F C8 0D 35 E2"
+
+    Private Shared Sub Connected(body As Action(Of frmMain, Adapter))
+        Using a As New Adapter()
+            UI.Run(Sub()
+                       Dim f As frmMain = UI.Main()
+                       f.cb_SerialPort.Text = a.Port
+                       f.btnOpen.PerformClick()
+                       Try
+                           Setup_Can_Speed(3)
+                           body(f, a)
+                       Finally
+                           f.btnClose.PerformClick()
+                       End Try
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ScanWithUidSearch_FindsTheUid_AndItsRowOpensFrmUUID()
+        Connected(Sub(f, a)
+                      f.chk_uid_search.Checked = True
+                      f.chk_all_uid.Checked = True
+                      Try
+                          f.btn_Scan.PerformClick()
+                      Finally
+                          f.chk_uid_search.Checked = False
+                          f.chk_all_uid.Checked = False
+                      End Try
+                      Dim row = f.ListServo.Items(0).SubItems
+                      Assert.Equal("1", row(s_list_all.index_of_servo_id).Text)
+                      Assert.Equal("16", row(s_list_all.index_of_node_id).Text)
+                      Assert.True(UI.Pump(2000, Function() f.ListUUID.Items.Count = 1))
+                      Assert.Equal(UID, f.ListUUID.Items(0).SubItems(1).Text)
+                      Dim shown As String = Nothing
+                      UI.OnDialog(Of frmUUID)(Sub(d)
+                                                  shown = d.txt_uuid.Text & " / " & d.txt_servo_id.Text & " / " & d.txt_node_id.Text
+                                                  d.Close()
+                                              End Sub)
+                      f.ListUUID.Items(0).Selected = True
+                      UI.DoubleClick(f.ListUUID)
+                      Assert.Equal(UID & " / 1 / 16", shown)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SeekWithAPrefix_GetsTheServosNextUidBytes()
+        Connected(Sub(f, a)
+                      UI.LogText()
+                      LogSendRecv = True
+                      Try
+                          f.text_uid.Text = "3A 10 5C 22"
+                          f.num_seek_uid_len.Value = 4
+                          f.num_magic_v1_3.Value = 129
+                          f.btn_send_seek_uid.Visible = True
+                          f.btn_send_seek_uid.PerformClick()
+                          Assert.True(UI.Pump(2000, Function() UI.LogText().Contains("A:7FF 4B 81 9E 01 47 B3")))
+                      Finally
+                          LogSendRecv = False
+                      End Try
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Crc8Test_LogsTheCrcOfTheTypedBytes_DroppingWhatIsNotAByteInHex()
+        UI.Run(Sub()
+                   Dim f As frmMain = UI.Main()
+                   f.btn_test_crc8.Visible = True
+                   f.txt_crc8.Text = "01 02 03"
+                   f.btn_test_crc8.PerformClick()
+                   Dim crc As Byte = crc_8(crc_8(crc_8(&HFF, 1), 2), 3)
+                   Assert.Contains("CRC8 [01 02 03] = " & Hex2(crc), UI.LogText())
+                   f.txt_crc8.Text = "0x1 zz"
+                   f.btn_test_crc8.PerformClick()
+                   Assert.Contains("CRC8 [0x1 zz] = " & Hex2(crc_8(&HFF, 0)), UI.LogText())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TestLong_ReadsTwoRegistersByUid_BothWaysInSeveralFrames()
+        Connected(Sub(f, a)
+                      f.text_uid.Text = UID
+                      f.btn_test_long_msg.Visible = True
+                      f.btn_test_long_msg.PerformClick()
+                      Assert.True(UI.Pump(2000, Function() UI.LogText().Contains("ZUv2: UID[" & UID & "]A1=0x32(50) V1=0x1(1)A2=0x3E(62) V2=0x10(16)")))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProtocolAndCanFdButtons_OpenTheirWindows()
+        UI.Run(Sub()
+                   Dim f As frmMain = UI.Main()
+                   g_selected_servo_id = 5
+                   f.btn_protocol_test.Visible = True
+                   f.btn_protocol_test.PerformClick()
+                   Dim p As frmProtocolTest = Global.CANservo_UI.My.MyProject.Forms.frmProtocolTest
+                   Assert.True(p.Visible)
+                   Assert.Equal(5D, p.num_id1.Value)
+                   p.Close()
+                   f.btn_can_fd.Visible = True
+                   f.btn_can_fd.PerformClick()
+                   Dim c As frmCANFD = Global.CANservo_UI.My.MyProject.Forms.frmCANFD
+                   Assert.True(c.Visible)
+                   c.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Hls12_ShowsItsPanelsInsteadOfZeroNow()
+        UI.Run(Sub()
+                   Dim f As frmMain = UI.Main()
+                   g_enable_param_function = True
+                   Try
+                       f.Update_Screen()
+                       Assert.True(f.chk_write_with_zero_now.Visible)
+                       f.chk_HLS12.Checked = True
+                       Assert.False(f.chk_write_with_zero_now.Visible)
+                       Assert.True(f.gb_HLS12_mm.Visible)
+                   Finally
+                       f.chk_HLS12.Checked = False
+                       g_enable_param_function = False
+                       f.Update_Screen()
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Extreme_StepsTheServosTargetThroughNextPos()
+        Connected(Sub(f, a)
+                      f.num_extreme_test_interval_msec.Value = 50
+                      f.chk_auto_test.Visible = True
+                      Dim start As Integer = v_pos
+                      f.chk_auto_test.Checked = True
+                      Try
+                          Assert.True(UI.Pump(2000, Function() v_pos = ((start + 1) And 3)))
+                      Finally
+                          f.chk_auto_test.Checked = False
+                      End Try
+                      Assert.Equal(v_position, f.Read_Value(30, xProtocol.xCAN20A, 1, 16))
+                      Assert.NotEqual(0, v_position)
+                  End Sub)
+    End Sub
+End Class
