@@ -104,12 +104,36 @@ Module Program
                 For L As Integer = 1 To Math.Min(255, avail - 4)
                     If b(s + L + 3) = &HA AndAlso b(s + L + 2) = L AndAlso b(s + L + 1) = CrcOf(b.GetRange(s + 1, L)) Then
                         Log("CRC-8 frame: " & HexOf(b.Skip(s).Take(L + 4)))
+                        CrcCommand(b.GetRange(s + 1, L).ToArray())
                         Return L + 4
                     End If
                 Next
         End Select
         Return 0
     End Function
+
+    ''' <summary>
+    ''' A CRC-8 framed command ("K" and three letters, then its data). "KRSS" restarts the adapter;
+    ''' every other one is answered 0B | its first four bytes and "OK" (the version for "KWAU") |
+    ''' CRC-8 | length | 0C.
+    ''' </summary>
+    Private Sub CrcCommand(p() As Byte)
+        Dim name As String = Text.Encoding.ASCII.GetString(p, 0, Math.Min(4, p.Length))
+        If name = "KRSS" Then
+            speed_index = 0
+            report = False
+            Log("restart")
+            Return
+        End If
+        Dim answer As New List(Of Byte)(p.Take(4))
+        answer.AddRange(Text.Encoding.ASCII.GetBytes(If(name = "KWAU", " DPC-CAN " & (VERSION / 10).ToString("0.0"), " OK")))
+        Dim msg As New List(Of Byte) From {&HB}
+        msg.AddRange(answer)
+        msg.Add(CrcOf(answer))
+        msg.Add(CByte(answer.Count))
+        msg.Add(&HC)
+        Send(msg.ToArray())
+    End Sub
 
     Private Sub Framed(p() As Byte)
         Select Case p(0)

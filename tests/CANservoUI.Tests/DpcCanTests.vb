@@ -1,0 +1,105 @@
+Imports System.Text.RegularExpressions
+
+''' <summary>
+''' frmMain's adapter tools: reset, stay connected and the serial console, against the
+''' serial-adapter stand-in.
+''' </summary>
+Public Class DpcCanTests
+    Private Shared Sub Connected(body As Action(Of frmMain, Adapter))
+        Using a As New Adapter()
+            UI.Run(Sub()
+                       Dim f As frmMain = UI.Main()
+                       f.cb_SerialPort.Text = a.Port
+                       f.btnOpen.PerformClick()
+                       Try
+                           body(f, a)
+                       Finally
+                           f.btnClose.PerformClick()
+                       End Try
+                   End Sub)
+        End Using
+    End Sub
+
+    Private Shared Function Count(log As String, what As String) As Integer
+        Return Regex.Matches(log, Regex.Escape(what)).Count
+    End Function
+
+    <Fact>
+    Public Sub ResetDpcCan_RestartsTheAdapter_AndLeavesTheProgramConnected()
+        Connected(Sub(f, a)
+                      f.btn_reset_dpc_can.Visible = True
+                      f.btn_reset_dpc_can.PerformClick()
+                      Assert.True(UI.Pump(5000, Function() Not f.timer_reset_dpc_can.Enabled))
+                      Assert.True(f.btnClose.Enabled)
+                      Assert.Equal(a.Port & ": 3.1 B1T0", f.text_log.Text)
+                      Assert.Contains("restart", a.Log())
+                      Assert.Equal(2, Count(a.Log(), "version asked"))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StayConnected_ReopensThePortAfterItsInterval_AndTheServoStillAnswers()
+        Connected(Sub(f, a)
+                      WriteRead_Value(True, "DPC-CAN", "Stay Interval sec", "1", "")
+                      f.WriteRead_Params(False)
+                      f.cb_SerialPort.Text = a.Port
+                      f.chk_stay_connected.Visible = True
+                      f.chk_stay_connected.Checked = True
+                      Try
+                          Assert.True(UI.Pump(6000, Function() Count(a.Log(), "version asked") >= 2))
+                      Finally
+                          f.chk_stay_connected.Checked = False
+                          WriteRead_Value(True, "DPC-CAN", "Stay Interval sec", "3600", "")
+                          f.WriteRead_Params(False)
+                      End Try
+                      Assert.True(f.btnClose.Enabled)
+                      Setup_Can_Speed(3)
+                      Assert.Equal(16, f.Read_Value(62, xProtocol.xCAN20A, 1, 16))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SerialConsole_SendsFramedOrDirect_AndShowsWhatComesBack()
+        Connected(Sub(f, a)
+                      f.chk_read.Visible = True
+                      f.chk_read.Checked = True
+                      Try
+                          f.btn_send_serial.Visible = True
+                          f.txt_serial_send.Text = "4B 50 33 54 10 00 05"
+                          f.btn_send_serial.PerformClick()
+                          Assert.True(UI.Pump(2000, Function() f.txt_serial_result.Text.Contains("4B 50 33 54 20 4F 4B")))
+                          Assert.Contains("CRC-8 frame: 09 4B 50 33 54 10 00 05 ", a.Log())
+                          f.chk_serial_direct.Checked = True
+                          f.txt_serial_send.Text = "02 56 53 00 00 00 00 03"
+                          f.btn_send_serial.PerformClick()
+                          Assert.True(UI.Pump(2000, Function() f.txt_serial_result.Text.Contains("04 10 1F")))
+                          Dim before As String = a.Log()
+                          For Each bad As String In {"", "zz", "4"}
+                              f.txt_serial_send.Text = bad
+                              f.btn_send_serial.PerformClick()
+                          Next
+                          UI.Pump(300)
+                          Assert.Equal(before, a.Log())
+                      Finally
+                          f.chk_serial_direct.Checked = False
+                          f.chk_read.Checked = False
+                      End Try
+                      Assert.True(f.timer_read_serial_fast.Enabled)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AutoSend_RepeatsTheCommandUntilUnticked()
+        Connected(Sub(f, a)
+                      f.txt_serial_send.Text = "4B 50 33 54 10 00 05"
+                      f.chk_send_repeat.Visible = True
+                      f.chk_send_repeat.Checked = True
+                      Assert.True(UI.Pump(3000, Function() Count(a.Log(), "09 4B 50 33 54") >= 3))
+                      f.chk_send_repeat.Checked = False
+                      UI.Pump(200)
+                      Dim sent As Integer = Count(a.Log(), "09 4B 50 33 54")
+                      UI.Pump(500)
+                      Assert.Equal(sent, Count(a.Log(), "09 4B 50 33 54"))
+                  End Sub)
+    End Sub
+End Class
