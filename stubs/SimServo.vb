@@ -23,6 +23,7 @@ Public Class SimServo
     Public Const REG_DEFAULTS As Integer = 110
     Public Const REG_SAVE As Integer = 112
     Public Const REG_UNLOCK As Integer = 114
+    Public Const REG_AUTO_CALIB As Integer = 169
     Public Const REG_WINDOW As Integer = 248
     Public Const LONG_REQUEST_ID As UInteger = 2046
     Public Const LONG_REPLY_ID As UInteger = 2047
@@ -39,6 +40,17 @@ Public Class SimServo
     Private rx_long As New List(Of Byte)
     Private rx_frames As Integer
     Private tx_seq As Integer
+
+    ' The pot calibration: the unlock sequence on 114, the points set while it collects them
+    ' (position, pot reading), and the automatic calibration, which takes autocal_ms (0: never ends)
+    ' and fails where autocal_fail is 1.
+    Private Shared ReadOnly UnlockKeys() As UShort = {&H9C9C, &H9C51, &H9C85}
+    Private unlock_step As Integer
+    Private pot_collect As Boolean
+    Public PotPoints As New List(Of UShort())
+    Private autocal_ms As Integer = 1000
+    Private autocal_fail As Boolean
+    Private autocal_since As Date = Date.MaxValue
 
     ' What the servo goes by until its next reset: a protocol or ID written and saved takes effect
     ' at the reset, as on the device.
@@ -59,7 +71,11 @@ Public Class SimServo
             If p <= 0 Then Continue For
             Dim key As String = line.Substring(0, p).Trim().ToLowerInvariant()
             Dim value As String = line.Substring(p + 1).Trim()
-            If key = "uid" Then
+            If key = "autocal_ms" Then
+                autocal_ms = CInt(value)
+            ElseIf key = "autocal_fail" Then
+                autocal_fail = (value = "1")
+            ElseIf key = "uid" Then
                 UID = value.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) Convert.ToByte(x, 16)).ToArray()
             ElseIf key.StartsWith("window.") Then
                 window(Convert.ToInt32(key.Substring(7), 16)) = CByte(Number(value))
@@ -111,17 +127,25 @@ Public Class SimServo
     ''' A register write; reset, save and defaults are commands, kept in no register.
     ''' </summary>
     Public Sub Write(addr As Integer, value As UShort)
+        Dim unlocked As Boolean = (unlock_step = UnlockKeys.Length)
+        Reg(addr) = value
         Select Case addr
             Case REG_RESET
                 If value = 1 Then Reset()
             Case REG_SAVE
                 If value = &HFFFF Then
-                    flash = CType(Reg.Clone(), UShort())
+                    flash = Saved()
                     Keep()
                 ElseIf value = &HF0F AndAlso Reg(REG_UNLOCK) = 20052 Then
-                    flash = CType(Reg.Clone(), UShort())
-                    factory = CType(Reg.Clone(), UShort())
+                    flash = Saved()
+                    factory = Saved()
                     Keep()
+                ElseIf unlocked AndAlso value = &HF08 Then
+                    pot_collect = True
+                ElseIf unlocked AndAlso value = &HF03 Then
+                    PotPoints.Clear()
+                ElseIf unlocked AndAlso value = &HF09 Then
+                    pot_collect = False
                 End If
             Case REG_DEFAULTS
                 If value = &HF0F Then
@@ -129,12 +153,32 @@ Public Class SimServo
                     flash = CType(factory.Clone(), UShort())
                     Keep()
                 End If
-            Case Else
-                Reg(addr) = value
+            Case REG_UNLOCK
+                If unlock_step < UnlockKeys.Length AndAlso value = UnlockKeys(unlock_step) Then
+                    unlock_step += 1
+                Else
+                    unlock_step = If(value = UnlockKeys(0), 1, 0)
+                End If
+            Case REG_AUTO_CALIB
+                If unlocked Then autocal_since = Now
         End Select
     End Sub
 
+    ''' <summary>
+    ''' The registers as flash keeps them: the commands written last are no part of them.
+    ''' </summary>
+    Private Function Saved() As UShort()
+        Dim f() As UShort = CType(Reg.Clone(), UShort())
+        f(REG_RESET) = 0 : f(REG_DEFAULTS) = 0 : f(REG_SAVE) = 0
+        Return f
+    End Function
+
     Public Function Read(addr As Integer) As UShort
+        If addr = REG_AUTO_CALIB AndAlso autocal_ms > 0 AndAlso (Now - autocal_since).TotalMilliseconds >= autocal_ms Then
+            ' Done: 0 when it has calibrated, FFFF when it has failed.
+            autocal_since = Date.MaxValue
+            Reg(addr) = If(autocal_fail, &HFFFFUS, 0US)
+        End If
         If addr = REG_WINDOW Then
             ' The byte at the address written last to 248, with its complement above it.
             Dim b As Byte = 0
@@ -271,6 +315,22 @@ Public Class SimServo
                 Dim a As Integer = msg(at) + msg(at + 1) * 256
                 Dim v As UShort = Read(a)
                 r.AddRange({msg(at), msg(at + 1), CByte(v And &HFF), CByte(v >> 8)})
+            Next
+        ElseIf Starts(msg, "ZPST") AndAlso msg.Count = 11 AndAlso ForMe(msg(8)) Then
+            ' A calibration point: the position, with the pot's reading there.
+            If pot_collect Then
+                Dim p As Integer = msg(9) Or (CInt(msg(10)) << 8)
+                If p >= 32768 Then p -= 65536
+                PotPoints.Add({CUShort(p And &HFFFF), CUShort(Math.Max(0, Math.Min(4095, (p + 8192) * 4095 \ 16384)))})
+            End If
+        ElseIf Starts(msg, "ZPGS") AndAlso msg.Count = 13 AndAlso ForMe(msg(8)) Then
+            ' The pot points from a start index: "ZPVS", node, servo ID, start, count, then P and V.
+            Dim first As Integer = msg(9) + msg(10) * 256
+            Dim items = PotPoints.Skip(first).Take(msg(11) + msg(12) * 256).ToList()
+            r.AddRange(Text.Encoding.ASCII.GetBytes("ZPVS")) : r.AddRange(BitConverter.GetBytes(NodeID)) : r.Add(ServoID)
+            r.AddRange({msg(9), msg(10), CByte(items.Count And &HFF), CByte(items.Count >> 8)})
+            For Each pv As UShort() In items
+                r.AddRange(BitConverter.GetBytes(pv(0))) : r.AddRange(BitConverter.GetBytes(pv(1)))
             Next
         End If
         If r.Count > 0 Then LongReply(r, replies)

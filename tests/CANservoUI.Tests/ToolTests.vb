@@ -13,6 +13,7 @@ Public Class ToolTests
                        f.btnOpen.PerformClick()
                        Try
                            Setup_Can_Speed(3)
+                           f.rb_protocol_CAN_20A.Checked = True
                            body(f, a)
                        Finally
                            f.btnClose.PerformClick()
