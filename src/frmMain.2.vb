@@ -192,6 +192,8 @@ Partial Public Class frmMain
 
 
         Call init_program()
+        Dim n As Integer = Param_Address_Range - 1
+        ReDim Param(n), fParam(n), ParamType(n), Param_User(n), fParam_User(n), Param_Factory(n), fParam_Factory(n), OptionData(n)
         Call init_can_tables()
         Call init_interfaces()
 

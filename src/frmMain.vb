@@ -86,7 +86,7 @@ Partial Public Class frmMain
     Dim g_max_read_value As Integer
 
     ''' <summary>
-    ''' These arrays are Nothing until ReDim gives them bounds; indexing them before then throws.
+    ''' frmMain_Load gives these arrays Param_Address_Range entries, one a register address.
     ''' </summary>
     Dim Param() As Integer
     ''' <summary>
@@ -101,8 +101,7 @@ Partial Public Class frmMain
     Dim fParamLoaded As Boolean
 
     ''' <summary>
-    ''' The user and factory arrays are also Nothing until ReDim; the declarations do not keep their
-    ''' lengths equal to those of Param.
+    ''' The user and factory arrays get the same Param_Address_Range entries in frmMain_Load.
     ''' </summary>
     Dim Param_User() As Integer
     Dim fParam_User() As Boolean
@@ -230,7 +229,7 @@ Partial Public Class frmMain
 
 #Region "Pot Cali"
     ''' <summary>
-    ''' Nothing until ReDim.
+    ''' Param_Address_Range entries, from frmMain_Load.
     ''' </summary>
     Private OptionData() As Integer
     ''' <summary>

@@ -24,6 +24,7 @@ Public Class SimServo
     Public Const REG_SAVE As Integer = 112
     Public Const REG_UNLOCK As Integer = 114
     Public Const REG_AUTO_CALIB As Integer = 169
+    Public Const REG_ECHO As Integer = 198
     Public Const REG_WINDOW As Integer = 248
     Public Const LONG_REQUEST_ID As UInteger = 2046
     Public Const LONG_REPLY_ID As UInteger = 2047
@@ -50,6 +51,11 @@ Public Class SimServo
     Public PotPoints As New List(Of UShort())
     Private autocal_ms As Integer = 1000
     Private autocal_fail As Boolean
+
+    ' The factory unlock on 114 (20052, then 7934 for level 2) lets 112 = 0F0F save the factory
+    ' copy; registers listed in "fixed" keep their value whatever is written.
+    Private factory_unlock As Boolean
+    Private fixed As New HashSet(Of Integer)
     Private autocal_since As Date = Date.MaxValue
 
     ' What the servo goes by until its next reset: a protocol or ID written and saved takes effect
@@ -61,8 +67,9 @@ Public Class SimServo
 
     ''' <summary>
     ''' The settings file holds lines "address=value" for the registers, "window.XXXX=byte" for
-    ''' the bytes read through register 248 (XXXX in hex) and "uid=" with the 16 bytes of the UID in
-    ''' hex; ';' starts a comment. The flash copy lives beside it, in the same name with ".flash".
+    ''' the bytes read through register 248 (XXXX in hex), "uid=" with the 16 bytes of the UID in
+    ''' hex, and the items named above; ';' starts a comment. The flash copy lives beside it, in the
+    ''' same name with ".flash".
     ''' </summary>
     Public Sub New(settings_file As String)
         For Each raw As String In File.ReadAllLines(settings_file)
@@ -75,6 +82,8 @@ Public Class SimServo
                 autocal_ms = CInt(value)
             ElseIf key = "autocal_fail" Then
                 autocal_fail = (value = "1")
+            ElseIf key = "fixed" Then
+                fixed.UnionWith(value.Split(","c).Select(Function(x) CInt(x)))
             ElseIf key = "uid" Then
                 UID = value.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) Convert.ToByte(x, 16)).ToArray()
             ElseIf key.StartsWith("window.") Then
@@ -117,6 +126,8 @@ Public Class SimServo
     ''' </summary>
     Public Sub Reset()
         Reg = CType(flash.Clone(), UShort())
+        factory_unlock = False
+        unlock_step = 0
         Protocol = Reg(REG_PROTOCOL)
         SpeedKbps = Speeds(Math.Min(CInt(Reg(REG_CAN_SPEED)), Speeds.Length - 1))
         NodeID = Reg(REG_NODE_ID)
@@ -128,6 +139,7 @@ Public Class SimServo
     ''' </summary>
     Public Sub Write(addr As Integer, value As UShort)
         Dim unlocked As Boolean = (unlock_step = UnlockKeys.Length)
+        If fixed.Contains(addr) Then Return
         Reg(addr) = value
         Select Case addr
             Case REG_RESET
@@ -136,7 +148,7 @@ Public Class SimServo
                 If value = &HFFFF Then
                     flash = Saved()
                     Keep()
-                ElseIf value = &HF0F AndAlso Reg(REG_UNLOCK) = 20052 Then
+                ElseIf value = &HF0F AndAlso factory_unlock Then
                     flash = Saved()
                     factory = Saved()
                     Keep()
@@ -154,6 +166,7 @@ Public Class SimServo
                     Keep()
                 End If
             Case REG_UNLOCK
+                factory_unlock = (value = 20052) OrElse (factory_unlock AndAlso value = &H7934)
                 If unlock_step < UnlockKeys.Length AndAlso value = UnlockKeys(unlock_step) Then
                     unlock_step += 1
                 Else
@@ -165,11 +178,12 @@ Public Class SimServo
     End Sub
 
     ''' <summary>
-    ''' The registers as flash keeps them: the commands written last are no part of them.
+    ''' The registers as flash keeps them: the commands written last and the echo are no part of
+    ''' them.
     ''' </summary>
     Private Function Saved() As UShort()
         Dim f() As UShort = CType(Reg.Clone(), UShort())
-        f(REG_RESET) = 0 : f(REG_DEFAULTS) = 0 : f(REG_SAVE) = 0
+        f(REG_RESET) = 0 : f(REG_DEFAULTS) = 0 : f(REG_SAVE) = 0 : f(REG_ECHO) = 0
         Return f
     End Function
 
@@ -180,9 +194,15 @@ Public Class SimServo
             Reg(addr) = If(autocal_fail, &HFFFFUS, 0US)
         End If
         If addr = REG_WINDOW Then
-            ' The byte at the address written last to 248, with its complement above it.
+            ' The byte at the address written last to 248, with its complement above it; from 6000
+            ' on, the bytes of the factory copy, low byte first.
             Dim b As Byte = 0
-            window.TryGetValue(Reg(REG_WINDOW), b)
+            Dim at As Integer = Reg(REG_WINDOW) - &H6000
+            If at >= 0 AndAlso at < 2 * factory.Length Then
+                b = CByte((factory(at \ 2) >> (8 * (at And 1))) And &HFF)
+            Else
+                window.TryGetValue(Reg(REG_WINDOW), b)
+            End If
             Return CUShort(((Not b And &HFF) << 8) Or b)
         End If
         Return Reg(addr)

@@ -55,10 +55,10 @@ Public Module UI
     ''' Acts on the next window of type T once it shows: a modal dialog runs its own message loop, so
     ''' the test answers it from a timer.
     ''' </summary>
-    Public Sub OnDialog(Of T As Form)(act As Action(Of T))
+    Public Sub OnDialog(Of T As Form)(act As Action(Of T), Optional fits As Func(Of T, Boolean) = Nothing)
         Dim timer As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                   Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) fits Is Nothing OrElse fits(x))
                                    If d IsNot Nothing AndAlso d.Visible Then
                                        timer.Dispose()
                                        act(d)
@@ -92,5 +92,36 @@ Public Module UI
     ''' </summary>
     Public Sub DoubleClick(c As Control)
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    Private Function Field(o As Object, name As String) As Object
+        Return GetType(FileDialog).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(o)
+    End Function
+
+    ''' <summary>
+    ''' Answers the next showing of a file dialog as a user would: types the path and presses its
+    ''' Open or Save button.
+    ''' </summary>
+    Public Sub OnFileDialog(dialog As FileDialog, path As String)
+        Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim form As Form = CType(Field(dialog, "form"), Form)
+                                   If form IsNot Nothing AndAlso form.Visible Then
+                                       timer.Dispose()
+                                       CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = path
+                                       CType(Field(dialog, "openSaveButton"), Button).PerformClick()
+                                   End If
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Closes the next message box once it shows, handing its text to the test.
+    ''' </summary>
+    Public Sub OnMessageBox(read As Action(Of String))
+        OnDialog(Of Form)(Sub(d)
+                              read(CStr(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)))
+                              d.Close()
+                          End Sub, Function(d) d.GetType().Name = "MessageBoxForm")
     End Sub
 End Module
