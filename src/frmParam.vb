@@ -870,6 +870,8 @@ Public Class frmParam
                 Try
                     ' A file that fails to load shows a message and nothing is sent to the servo.
                     mFile.Load_File(.FileName)
+                    ' An image whose check failed is refused as a file that can't be loaded.
+                    If Not mFile.fAppImage Then Throw New IO.InvalidDataException(.FileName)
                     f_success = True
                 Catch ex As Exception
                     MsgBox("Error Load File:" & .FileName)

@@ -2432,7 +2432,7 @@ Public Module modCANprotocol
                         Exit Sub
                     End If
                 End If
-                If get_string_in_array(LoadedFile, 0, 12) = "VALDANIA_UPDATE" Then
+                If get_string_in_array(LoadedFile, 0, 15) = "VALDANIA_UPDATE" Then
                     Dim p_param As Long
                     ' load_param returns the position of the "APP:" marker. It returns -1 when no
                     ' marker is found or "END" comes first, so the embedded image is searched for
@@ -2442,7 +2442,7 @@ Public Module modCANprotocol
                         ' Every offset from the marker onward is tried as an image start. A later
                         ' match replaces the AppImage taken from an earlier one.
                         For i As Long = p_param To LoadedSize - 5
-                            If get_string_in_array(LoadedFile, i, 5) = "VALDANIA" Then
+                            If get_string_in_array(LoadedFile, i, 8) = "VALDANIA" Then
                                 AppImage = Load_XHY(LoadedFile, i, LoadedSize - i)
 
                                 If AppImage Is Nothing Then
@@ -2547,22 +2547,22 @@ Public Module modCANprotocol
             Return p_app
         End Function
         ''' <summary>
-        ''' Takes the application out of an image that starts at D(start). The layout is an 8-byte
-        ''' tag, "Y" at offset 8, a 2-byte little-endian info length of at least 32, then the info
+        ''' Takes the application out of an image that starts at D(start). The layout is an 11-byte
+        ''' tag, "Y" at offset 11, a 2-byte little-endian info length of at least 32, then the info
         ''' bytes. Next come a 4-byte little-endian application length of at least 256 and the
         ''' application. The last 32 bytes of the len-byte block are a SHA-256 hash of everything
         ''' before them. Returns Nothing on any mismatch.
         ''' </summary>
         Public Function Load_XHY(ByRef D() As Byte, ByVal start As UInt32, ByVal len As UInt32) As Byte()
             Dim s As String
-            s = get_string_in_array(D, start, 8)
+            s = get_string_in_array(D, start, 11)
             If s = "VALDANIA004" Or s = "VALDANIA003" Then
-                If D(start + 8) <> Asc("Y") Then
+                If D(start + 11) <> Asc("Y") Then
                     Return Nothing
                 End If
-                ' Offsets count from start. Position 9 is the first byte after the tag and the "Y"
+                ' Offsets count from start. Position 12 is the first byte after the tag and the "Y"
                 ' marker.
-                Dim pos As Long = 9
+                Dim pos As Long = 12
                 Dim nLen As Long = 0
 
                 nLen = nLen + SHL(D(start + pos), 0) : pos += 1
@@ -2582,7 +2582,7 @@ Public Module modCANprotocol
                 Dim appLen As Integer = 0
 
                 ' Example: bytes 00 10 00 00 give appLen 4096. With a 32-byte info block the
-                ' application starts at offset 47, which is 9 + 2 + 32 + 4.
+                ' application starts at offset 50, which is 12 + 2 + 32 + 4.
                 appLen = CInt(SHL(D(start + pos), 0)) : pos += 1
                 appLen = CInt(appLen + SHL(D(start + pos), 8)) : pos += 1
                 appLen = CInt(appLen + SHL(D(start + pos), 16)) : pos += 1

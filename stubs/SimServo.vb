@@ -56,6 +56,19 @@ Public Class SimServo
     ' copy; registers listed in "fixed" keep their value whatever is written.
     Private factory_unlock As Boolean
     Private fixed As New HashSet(Of Integer)
+
+    ' The firmware: updated in the application ("ZFWU", then pieces asked with "ZGFL" and sent
+    ' with "ZSDF") or through the bootloader, which 114 = 7593 starts on the CAN ID written to F0
+    ' and F2 ("IF" inquiry, "ER" erase, "WB" and "WD" write, "EX" exit). The image received is
+    ' kept in the settings file's name with ".image"; its first 32 bytes are its info block. With
+    ' fw_stop_after the servo stops answering once it holds that many bytes of a new image.
+    Public Image As New List(Of Byte)
+    Private image_file As String
+    Private fw_stop_after As Integer = Integer.MaxValue
+    Private fw_new() As Byte
+    Private fw_name() As Byte
+    Private boot As Boolean
+    Private boot_id As UInteger
     Private autocal_since As Date = Date.MaxValue
 
     ' What the servo goes by until its next reset: a protocol or ID written and saved takes effect
@@ -82,6 +95,8 @@ Public Class SimServo
                 autocal_ms = CInt(value)
             ElseIf key = "autocal_fail" Then
                 autocal_fail = (value = "1")
+            ElseIf key = "fw_stop_after" Then
+                fw_stop_after = CInt(value)
             ElseIf key = "fixed" Then
                 fixed.UnionWith(value.Split(","c).Select(Function(x) CInt(x)))
             ElseIf key = "uid" Then
@@ -94,6 +109,8 @@ Public Class SimServo
         Next
         flash = CType(factory.Clone(), UShort())
         flash_file = settings_file & ".flash"
+        image_file = settings_file & ".image"
+        If File.Exists(image_file) Then Image.AddRange(File.ReadAllBytes(image_file))
         If File.Exists(flash_file) Then
             Dim lines() As String = File.ReadAllLines(flash_file)
             Words(lines(0), flash)
@@ -166,6 +183,10 @@ Public Class SimServo
                     Keep()
                 End If
             Case REG_UNLOCK
+                If value = &H7593 Then
+                    boot = True
+                    boot_id = Reg(&HF0) Or (CUInt(Reg(&HF2)) << 16)
+                End If
                 factory_unlock = (value = 20052) OrElse (factory_unlock AndAlso value = &H7934)
                 If unlock_step < UnlockKeys.Length AndAlso value = UnlockKeys(unlock_step) Then
                     unlock_step += 1
@@ -227,6 +248,10 @@ Public Class SimServo
         Dim replies As New List(Of Frame)
         If kbps <> SpeedKbps Then Return replies
         Dim d() As Byte = f.Data
+        If boot Then
+            If Not f.Ext AndAlso f.ID = boot_id Then Bootloader(d, replies)
+            Return replies
+        End If
         If Not f.Ext AndAlso f.ID = LONG_REQUEST_ID Then
             Dim msg As List(Of Byte) = LongFrame(d)
             If msg IsNot Nothing Then LongCommand(msg, replies)
@@ -311,6 +336,65 @@ Public Class SimServo
         tx_seq = (tx_seq + 1) And &H1F
     End Sub
 
+    Private Function IDs() As Byte()
+        Return BitConverter.GetBytes(NodeID).Concat({ServoID}).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' "ZMSG", the node and servo ID, a level, then the text.
+    ''' </summary>
+    Private Sub Status(s As String, replies As List(Of Frame))
+        LongReply(Text.Encoding.ASCII.GetBytes("ZMSG").Concat(IDs()).Concat({CByte(0)}).Concat(Text.Encoding.ASCII.GetBytes(s)).ToList(), replies)
+    End Sub
+
+    ''' <summary>
+    ''' "ZGFL", the node and servo ID, the offset in 3 bytes, then the name of the file asked for.
+    ''' </summary>
+    Private Sub AskFile(at As Integer, replies As List(Of Frame))
+        Dim r As List(Of Byte) = Text.Encoding.ASCII.GetBytes("ZGFL").Concat(IDs()).ToList()
+        r.AddRange({CByte(at And &HFF), CByte((at >> 8) And &HFF), CByte((at >> 16) And &HFF), CByte(fw_name.Length)})
+        r.AddRange(fw_name)
+        LongReply(r, replies)
+    End Sub
+
+    Private Sub Keep_Image(data As IEnumerable(Of Byte))
+        Image = New List(Of Byte)(data)
+        File.WriteAllBytes(image_file, Image.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The bootloader's commands on its CAN ID. "IF" is answered with the info: CC when the image
+    ''' is valid (else 0) and its first 32 bytes, in "q" frames of 6 bytes numbered from C0, then
+    ''' "q" FF and the length.
+    ''' </summary>
+    Private Sub Bootloader(d() As Byte, replies As List(Of Frame))
+        If d.Length < 2 Then Return
+        Dim cmd As String = Text.Encoding.ASCII.GetString(d, 0, 2)
+        Select Case cmd
+            Case "IF"
+                If fw_new IsNot Nothing AndAlso fw_new.Length >= fw_stop_after Then Return
+                Dim info As New List(Of Byte) From {CByte(If(Image.Count >= 32, &HCC, 0))}
+                info.AddRange(Image.Concat(New Byte(31) {}).Take(32))
+                For i As Integer = 0 To info.Count - 1 Step 6
+                    replies.Add(New Frame(boot_id, False, New Byte() {&H71, CByte(&HC0 + i \ 6)}.Concat(info.Skip(i).Take(6)).ToArray()))
+                Next
+                replies.Add(New Frame(boot_id, False, New Byte() {&H71, &HFF, CByte(info.Count), 0}))
+            Case "ER"
+                Image.Clear()
+            Case "WB"
+                fw_new = New Byte() {}
+            Case "WD"
+                If fw_new Is Nothing OrElse fw_new.Length >= fw_stop_after Then Return
+                fw_new = fw_new.Concat(d.Skip(2)).ToArray()
+                Image = New List(Of Byte)(fw_new)
+            Case "EX"
+                If fw_new IsNot Nothing Then Keep_Image(fw_new)
+                fw_new = Nothing
+                boot = False
+                Reset()
+        End Select
+    End Sub
+
     Private Shared Function Starts(msg As List(Of Byte), cmd As String) As Boolean
         Return msg.Count >= cmd.Length AndAlso Text.Encoding.ASCII.GetString(msg.Take(cmd.Length).ToArray()) = cmd
     End Function
@@ -336,6 +420,27 @@ Public Class SimServo
                 Dim v As UShort = Read(a)
                 r.AddRange({msg(at), msg(at + 1), CByte(v And &HFF), CByte(v >> 8)})
             Next
+        ElseIf Starts(msg, "ZFWU") AndAlso msg.Count >= 13 AndAlso msg.Count = 13 + msg(12) AndAlso ForMe(msg(8)) Then
+            ' An update in the application: it begins, then asks for the file from offset 0.
+            fw_new = New Byte(msg(9) + msg(10) * 256 + msg(11) * 65536 - 1) {}
+            fw_name = msg.Skip(13).ToArray()
+            Status("(0000) Update: Begin", replies)
+            AskFile(0, replies)
+        ElseIf Starts(msg, "ZSDF") AndAlso msg.Count > 12 AndAlso ForMe(msg(8)) AndAlso fw_new IsNot Nothing Then
+            ' A piece of the file: kept, then the next one is asked, or the image is checked.
+            Dim at As Integer = msg(9) + msg(10) * 256 + msg(11) * 65536
+            Dim n As Integer = Math.Min(msg.Count - 12, fw_new.Length - at)
+            msg.CopyTo(12, fw_new, at, n)
+            If at + n > fw_stop_after Then Return
+            If at + n < fw_new.Length Then
+                AskFile(at + n, replies)
+            Else
+                Status("(0001) App image checking", replies)
+                Status("(0010) Valid app image", replies)
+                Keep_Image(fw_new)
+                fw_new = Nothing
+                Status("(0999) Update: Done", replies)
+            End If
         ElseIf Starts(msg, "ZPST") AndAlso msg.Count = 11 AndAlso ForMe(msg(8)) Then
             ' A calibration point: the position, with the pot's reading there.
             If pot_collect Then
