@@ -272,4 +272,7 @@ Public Class frmLCDP
         frmMain.SendLCDP_ALL(LCDP_Data, False)
     End Sub
 
+    Private Sub btn_close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_close.Click
+        Me.Close()
+    End Sub
 End Class

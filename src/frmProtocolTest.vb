@@ -1226,4 +1226,15 @@ Public Class frmProtocolTest
         frmProtocolV2_2.Show()
         frmProtocolV2_2.BringToFront()
     End Sub
+    ''' <summary>
+    ''' A UID seek with the first num_send_len bytes of the UID in text_uid and the magic key, as
+    ''' frmMain's seek builds it; txt_crc shows the CRC16 the long-message code computes for it.
+    ''' </summary>
+    Private Sub btn_send_seek_uid_Click(sender As Object, e As EventArgs) Handles btn_send_seek_uid.Click
+        Dim uid() As Byte = get_uuid_from_text_input(text_uid.Text)
+        If uid Is Nothing Then Exit Sub
+        Dim M As CanMsgC = Get_Seek_Command_Msg(CByte(num_magic.Value), uid.Take(CInt(num_send_len.Value)).ToList())
+        txt_crc.Text = "CRC16 = " & Hex4(New Crc16().crc16_array(&HFFFFUS, M.CAN_DATA, 0, M.CAN_LEN))
+        Send_CAN_Message_0(M)
+    End Sub
 End Class

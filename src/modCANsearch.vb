@@ -182,6 +182,9 @@ Public Module modCANsearch
             Catch ex As Exception
 
             End Try
+            ' Mono lists /dev/tty* names, never a COM name; there a COM port is the device of that
+            ' name in the working directory.
+            If Not f_port_exists Then f_port_exists = IO.File.Exists(a0)
 
             If f_port_exists Then
                 If s <> "" Then
