@@ -51,6 +51,27 @@ Public Class Adapter
         Return File.ReadAllText(Path.Combine(Dir, "adapter.log"))
     End Function
 
+    ''' <summary>
+    ''' Starts the stand-in with the servo changes given, opens its port from the main window at the
+    ''' servo's speed and protocol, runs the body and closes the port again.
+    ''' </summary>
+    Public Shared Sub Connected(body As Action(Of frmMain, Adapter), ParamArray servo() As String)
+        Using a As New Adapter(servo)
+            UI.Run(Sub()
+                       Dim f As frmMain = UI.Main()
+                       f.cb_SerialPort.Text = a.Port
+                       f.btnOpen.PerformClick()
+                       Try
+                           Setup_Can_Speed(3)
+                           f.rb_protocol_CAN_20A.Checked = True
+                           body(f, a)
+                       Finally
+                           f.btnClose.PerformClick()
+                       End Try
+                   End Sub)
+        End Using
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Shell("--stop """ & Dir & """")
     End Sub

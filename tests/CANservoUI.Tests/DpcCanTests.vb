@@ -6,20 +6,6 @@ Imports System.Text.RegularExpressions
 ''' serial-adapter stand-in.
 ''' </summary>
 Public Class DpcCanTests
-    Private Shared Sub Connected(body As Action(Of frmMain, Adapter))
-        Using a As New Adapter()
-            UI.Run(Sub()
-                       Dim f As frmMain = UI.Main()
-                       f.cb_SerialPort.Text = a.Port
-                       f.btnOpen.PerformClick()
-                       Try
-                           body(f, a)
-                       Finally
-                           f.btnClose.PerformClick()
-                       End Try
-                   End Sub)
-        End Using
-    End Sub
 
     Private Shared Function Count(log As String, what As String) As Integer
         Return Regex.Matches(log, Regex.Escape(what)).Count
@@ -27,7 +13,7 @@ Public Class DpcCanTests
 
     <Fact>
     Public Sub ResetDpcCan_RestartsTheAdapter_AndLeavesTheProgramConnected()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       f.btn_reset_dpc_can.Visible = True
                       f.btn_reset_dpc_can.PerformClick()
                       Assert.True(UI.Pump(5000, Function() Not f.timer_reset_dpc_can.Enabled))
@@ -40,7 +26,7 @@ Public Class DpcCanTests
 
     <Fact>
     Public Sub StayConnected_ReopensThePortAfterItsInterval_AndTheServoStillAnswers()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       WriteRead_Value(True, "DPC-CAN", "Stay Interval sec", "1", "")
                       f.WriteRead_Params(False)
                       f.cb_SerialPort.Text = a.Port
@@ -61,7 +47,7 @@ Public Class DpcCanTests
 
     <Fact>
     Public Sub SerialConsole_SendsFramedOrDirect_AndShowsWhatComesBack()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       f.chk_read.Visible = True
                       f.chk_read.Checked = True
                       Try
@@ -93,7 +79,7 @@ Public Class DpcCanTests
 
     <Fact>
     Public Sub AutoSend_RepeatsTheCommandUntilUnticked()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       f.txt_serial_send.Text = "4B 50 33 54 10 00 05"
                       f.chk_send_repeat.Visible = True
                       f.chk_send_repeat.Checked = True
@@ -108,7 +94,7 @@ Public Class DpcCanTests
 
     <Fact>
     Public Sub Dpc20PinControls_SendTheirCommandOnce_WithACorrectCrc8()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       For Each c As CheckBox In {f.chk_3pin_tx_inv, f.chk_3pin_rx_inv, f.chk_3pin_break, f.chk_3pin_tx_on, f.chk_3pin_tx_off, f.chk_9xxx}
                           c.Checked = True
                       Next
@@ -128,7 +114,7 @@ Public Class DpcCanTests
 
     <Fact>
     Public Sub AutoPwmTests_StepThePulseWidth_UntilUnticked()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       For Each c As CheckBox In {f.chk_3pin_pwm_test, f.chk_4pin_pwm_test}
                           c.Checked = True
                           Assert.True(UI.Pump(5000, Function() Count(a.Log(), "09 4B 50 " & If(c Is f.chk_3pin_pwm_test, "33", "34") & " 54") >= 4))
@@ -148,7 +134,7 @@ Public Class DpcCanTests
 
     <Fact>
     Public Sub Connect57_TriesUntilTheServoAnswers_ThenShowsConnected()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       f.chk_connect_57.Checked = True
                       Assert.True(UI.Pump(3000, Function() Not f.timer_57_connecting.Enabled))
                       Assert.Equal(Color.Blue, f.btn_connected.BackColor)

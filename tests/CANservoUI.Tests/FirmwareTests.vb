@@ -10,27 +10,20 @@ Public Class FirmwareTests
     ''' it.
     ''' </summary>
     Private Shared Sub ParamWindow(body As Action(Of frmMain, frmParam, Adapter), ParamArray servo() As String)
-        Using a As New Adapter(servo)
-            UI.Run(Sub()
-                       Dim f As frmMain = UI.Main()
-                       f.cb_SerialPort.Text = a.Port
-                       f.btnOpen.PerformClick()
-                       Dim p As frmParam = Nothing
-                       Try
-                           f.btn_Scan.PerformClick()
-                           f.ListServo.Items(0).Selected = True
-                           UI.DoubleClick(f.ListServo)
-                           p = Application.OpenForms.OfType(Of frmParam)().First()
-                           Assert.True(UI.Pump(10000, Function() p.ListParam.Items.Count > 10))
-                           UI.LogText()
-                           Global.CANservo_UI.My.MyProject.Forms.frmLog.txt_log.Clear()
-                           body(f, p, a)
-                       Finally
-                           If p IsNot Nothing Then p.Close()
-                           f.btnClose.PerformClick()
-                       End Try
-                   End Sub)
-        End Using
+        Adapter.Connected(Sub(f, a)
+                              f.btn_Scan.PerformClick()
+                              f.ListServo.Items(0).Selected = True
+                              UI.DoubleClick(f.ListServo)
+                              Dim p As frmParam = Application.OpenForms.OfType(Of frmParam)().First()
+                              Try
+                                  Assert.True(UI.Pump(10000, Function() p.ListParam.Items.Count > 10))
+                                  UI.LogText()
+                                  Global.CANservo_UI.My.MyProject.Forms.frmLog.txt_log.Clear()
+                                  body(f, p, a)
+                              Finally
+                                  p.Close()
+                              End Try
+                          End Sub, servo)
     End Sub
 
     Private Shared Function Firmware(n As Integer) As Byte()

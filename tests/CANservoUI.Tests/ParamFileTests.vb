@@ -21,22 +21,17 @@ Public Class ParamFileTests
     ''' scanned and selected.
     ''' </summary>
     Private Shared Sub Selected(body As Action(Of frmMain, Adapter), ParamArray servo() As String)
-        Using a As New Adapter(servo)
-            UI.Run(Sub()
-                       Dim f As frmMain = UI.Main()
-                       Switches(f, a.Port, "Yes")
-                       f.btnOpen.PerformClick()
-                       Try
-                           f.btn_Scan.PerformClick()
-                           f.ListServo.Items(0).Selected = True
-                           f.Update_Screen()
-                           body(f, a)
-                       Finally
-                           f.btnClose.PerformClick()
-                           Switches(f, a.Port, "No")
-                       End Try
-                   End Sub)
-        End Using
+        Adapter.Connected(Sub(f, a)
+                              Switches(f, a.Port, "Yes")
+                              Try
+                                  f.btn_Scan.PerformClick()
+                                  f.ListServo.Items(0).Selected = True
+                                  f.Update_Screen()
+                                  body(f, a)
+                              Finally
+                                  Switches(f, a.Port, "No")
+                              End Try
+                          End Sub, servo)
     End Sub
 
     Private Shared Function Load(f As frmMain, file As String) As String

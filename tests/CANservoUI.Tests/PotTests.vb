@@ -12,26 +12,21 @@ Public Class PotTests
     End Sub
 
     Private Shared Sub Connected(body As Action(Of frmMain, Adapter), ParamArray servo() As String)
-        Using a As New Adapter(servo)
-            UI.Run(Sub()
-                       Dim f As frmMain = UI.Main()
-                       Switches(f, a, "Yes")
-                       f.btnOpen.PerformClick()
-                       Try
-                           Setup_Can_Speed(3)
-                           f.rb_protocol_CAN_20A.Checked = True
-                           g_servo_selected = True
-                           g_selected_servo_id = 1
-                           g_selected_node_id = 16
-                           f.Update_Screen()
-                           body(f, a)
-                       Finally
-                           f.btnClose.PerformClick()
-                           g_servo_selected = False
-                           Switches(f, a, "No")
-                       End Try
-                   End Sub)
-        End Using
+        Adapter.Connected(Sub(f, a)
+                              Switches(f, a, "Yes")
+                              Try
+                                  Setup_Can_Speed(3)
+                                  f.rb_protocol_CAN_20A.Checked = True
+                                  g_servo_selected = True
+                                  g_selected_servo_id = 1
+                                  g_selected_node_id = 16
+                                  f.Update_Screen()
+                                  body(f, a)
+                              Finally
+                                  g_servo_selected = False
+                                  Switches(f, a, "No")
+                              End Try
+                          End Sub, servo)
     End Sub
 
     <Fact>

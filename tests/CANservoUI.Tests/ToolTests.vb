@@ -5,26 +5,10 @@
 Public Class ToolTests
     Private Const UID As String = "3A 10 5C 22 9E 01 47 B3 00 24 61 7F C8 0D 35 E2"
 
-    Private Shared Sub Connected(body As Action(Of frmMain, Adapter))
-        Using a As New Adapter()
-            UI.Run(Sub()
-                       Dim f As frmMain = UI.Main()
-                       f.cb_SerialPort.Text = a.Port
-                       f.btnOpen.PerformClick()
-                       Try
-                           Setup_Can_Speed(3)
-                           f.rb_protocol_CAN_20A.Checked = True
-                           body(f, a)
-                       Finally
-                           f.btnClose.PerformClick()
-                       End Try
-                   End Sub)
-        End Using
-    End Sub
 
     <Fact>
     Public Sub ScanWithUidSearch_FindsTheUid_AndItsRowOpensFrmUUID()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       f.chk_uid_search.Checked = True
                       f.chk_all_uid.Checked = True
                       Try
@@ -51,7 +35,7 @@ Public Class ToolTests
 
     <Fact>
     Public Sub SeekWithAPrefix_GetsTheServosNextUidBytes()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       UI.LogText()
                       LogSendRecv = True
                       Try
@@ -84,7 +68,7 @@ Public Class ToolTests
 
     <Fact>
     Public Sub TestLong_ReadsTwoRegistersByUid_BothWaysInSeveralFrames()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       f.text_uid.Text = UID
                       f.btn_test_long_msg.Visible = True
                       f.btn_test_long_msg.PerformClick()
@@ -132,7 +116,7 @@ Public Class ToolTests
 
     <Fact>
     Public Sub Extreme_StepsTheServosTargetThroughNextPos()
-        Connected(Sub(f, a)
+        Adapter.Connected(Sub(f, a)
                       f.num_extreme_test_interval_msec.Value = 50
                       f.chk_auto_test.Visible = True
                       Dim start As Integer = v_pos
