@@ -5,14 +5,18 @@ Partial Public Class frmMain
     ''' ID, then the start index and the count, low byte first. The "ZPVS" reply is logged.
     ''' </summary>
     Private Sub btn_read_pot_data_Click(sender As Object, e As EventArgs) Handles btn_read_pot_data.Click
-        Dim A As New List(Of Byte)(System.Text.Encoding.ASCII.GetBytes("ZPGS"))
-        A.AddRange(BitConverter.GetBytes(CUInt(g_selected_node_id And &HFFFFFFFFL)))
-        A.Add(CByte(g_selected_servo_id And &HFF))
-        A.AddRange({0, 0, CByte(num_pot_data_count.Value And &HFF), CByte(num_pot_data_count.Value \ 256)})
-        Send_Pot_Message(A)
+        Send_Pot_Message("ZPGS", 0, 0, num_pot_data_count.Value And &HFF, num_pot_data_count.Value \ 256)
     End Sub
 
-    Sub Send_Pot_Message(A As List(Of Byte))
+    ''' <summary>
+    ''' A pot message to the selected servo: its four letters, the node ID in 4 bytes and the servo
+    ''' ID, then the data.
+    ''' </summary>
+    Sub Send_Pot_Message(cmd As String, ParamArray data() As Byte)
+        Dim A As New List(Of Byte)(System.Text.Encoding.ASCII.GetBytes(cmd))
+        A.AddRange(BitConverter.GetBytes(CUInt(g_selected_node_id And &HFFFFFFFFL)))
+        A.Add(CByte(g_selected_servo_id And &HFF))
+        A.AddRange(data)
         Dim M As New CanMsgC
         M.CAN_DATA = A.ToArray()
         M.CAN_LEN = A.Count
@@ -62,11 +66,7 @@ Partial Public Class frmMain
     Private Sub btn_pot_cali_points_set_pos_Click(sender As Object, e As EventArgs) Handles btn_pot_cali_points_set_pos.Click
         num_pot_cali_point_16384.Value = Math.Round(num_pot_cali_point_deg.Value * 16384 / 360)
         Dim v As Integer = CInt(num_pot_cali_point_16384.Value) And &HFFFF
-        Dim A As New List(Of Byte)(System.Text.Encoding.ASCII.GetBytes("ZPST"))
-        A.AddRange(BitConverter.GetBytes(CUInt(g_selected_node_id And &HFFFFFFFFL)))
-        A.Add(CByte(g_selected_servo_id And &HFF))
-        A.AddRange({CByte(v And &HFF), CByte(v \ 256)})
-        Send_Pot_Message(A)
+        Send_Pot_Message("ZPST", v And &HFF, v \ 256)
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
