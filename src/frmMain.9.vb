@@ -62,11 +62,15 @@ Partial Public Class frmMain
         Send_CAN_Message_0(Get_Seek_Command_Msg(CByte(num_magic_v1_3.Value), uid.Take(CInt(num_seek_uid_len.Value)).ToList()))
     End Sub
 
-    ''' <summary>
-    ''' The seek goes out g_uid_search_send_count times, one a tick, as the UID search sends its
-    ''' probes.
-    ''' </summary>
     Private Sub btn_send_seek_uid_Click(sender As Object, e As EventArgs) Handles btn_send_seek_uid.Click
+        Send_Seek_UID()
+    End Sub
+
+    ''' <summary>
+    ''' With Auto Send Seek, each tick sends the seek g_uid_search_send_count times, one a tick of
+    ''' timer_seek_uid, as the UID search sends its probes.
+    ''' </summary>
+    Private Sub timer_auto_uid_seek_test_Tick(sender As Object, e As EventArgs) Handles timer_auto_uid_seek_test.Tick
         g_send_seek_step = 0
         timer_seek_uid.Enabled = True
     End Sub
@@ -79,10 +83,6 @@ Partial Public Class frmMain
 
     Private Sub chk_auto_uid_seek_test_CheckedChanged(sender As Object, e As EventArgs) Handles chk_auto_uid_seek_test.CheckedChanged
         timer_auto_uid_seek_test.Enabled = chk_auto_uid_seek_test.Checked
-    End Sub
-
-    Private Sub timer_auto_uid_seek_test_Tick(sender As Object, e As EventArgs) Handles timer_auto_uid_seek_test.Tick
-        btn_send_seek_uid_Click(sender, e)
     End Sub
 
     Private Sub btn_test_crc8_Click(sender As Object, e As EventArgs) Handles btn_test_crc8.Click

@@ -14,133 +14,133 @@ Public Class DpcCanTests
     <Fact>
     Public Sub ResetDpcCan_RestartsTheAdapter_AndLeavesTheProgramConnected()
         Adapter.Connected(Sub(f, a)
-                      f.btn_reset_dpc_can.Visible = True
-                      f.btn_reset_dpc_can.PerformClick()
-                      Assert.True(UI.Pump(5000, Function() Not f.timer_reset_dpc_can.Enabled))
-                      Assert.True(f.btnClose.Enabled)
-                      Assert.Equal(a.Port & ": 3.1 B1T0", f.text_log.Text)
-                      Assert.Contains("restart", a.Log())
-                      Assert.Equal(2, Count(a.Log(), "version asked"))
-                  End Sub)
+                              f.btn_reset_dpc_can.Visible = True
+                              f.btn_reset_dpc_can.PerformClick()
+                              Assert.True(UI.Pump(5000, Function() Not f.timer_reset_dpc_can.Enabled))
+                              Assert.True(f.btnClose.Enabled)
+                              Assert.Equal(a.Port & ": 3.1 B1T0", f.text_log.Text)
+                              Assert.Contains("restart", a.Log())
+                              Assert.Equal(2, Count(a.Log(), "version asked"))
+                          End Sub)
     End Sub
 
     <Fact>
     Public Sub StayConnected_ReopensThePortAfterItsInterval_AndTheServoStillAnswers()
         Adapter.Connected(Sub(f, a)
-                      WriteRead_Value(True, "DPC-CAN", "Stay Interval sec", "1", "")
-                      f.WriteRead_Params(False)
-                      f.cb_SerialPort.Text = a.Port
-                      f.chk_stay_connected.Visible = True
-                      f.chk_stay_connected.Checked = True
-                      Try
-                          Assert.True(UI.Pump(6000, Function() Count(a.Log(), "version asked") >= 2))
-                      Finally
-                          f.chk_stay_connected.Checked = False
-                          WriteRead_Value(True, "DPC-CAN", "Stay Interval sec", "3600", "")
-                          f.WriteRead_Params(False)
-                      End Try
-                      Assert.True(f.btnClose.Enabled)
-                      Setup_Can_Speed(3)
-                      Assert.Equal(16, f.Read_Value(62, xProtocol.xCAN20A, 1, 16))
-                  End Sub)
+                              WriteRead_Value(True, "DPC-CAN", "Stay Interval sec", "1", "")
+                              f.WriteRead_Params(False)
+                              f.cb_SerialPort.Text = a.Port
+                              f.chk_stay_connected.Visible = True
+                              f.chk_stay_connected.Checked = True
+                              Try
+                                  Assert.True(UI.Pump(6000, Function() Count(a.Log(), "version asked") >= 2))
+                              Finally
+                                  f.chk_stay_connected.Checked = False
+                                  WriteRead_Value(True, "DPC-CAN", "Stay Interval sec", "3600", "")
+                                  f.WriteRead_Params(False)
+                              End Try
+                              Assert.True(f.btnClose.Enabled)
+                              Setup_Can_Speed(3)
+                              Assert.Equal(16, f.Read_Value(62, xProtocol.xCAN20A, 1, 16))
+                          End Sub)
     End Sub
 
     <Fact>
     Public Sub SerialConsole_SendsFramedOrDirect_AndShowsWhatComesBack()
         Adapter.Connected(Sub(f, a)
-                      f.chk_read.Visible = True
-                      f.chk_read.Checked = True
-                      Try
-                          f.btn_send_serial.Visible = True
-                          f.txt_serial_send.Text = "4B 50 33 54 10 00 05"
-                          f.btn_send_serial.PerformClick()
-                          Assert.True(UI.Pump(2000, Function() f.txt_serial_result.Text.Contains("4B 50 33 54 20 4F 4B")))
-                          Assert.Contains("CRC-8 frame: 09 4B 50 33 54 10 00 05 ", a.Log())
-                          f.chk_serial_direct.Checked = True
-                          f.txt_serial_send.Text = "02 56 53 00 00 00 00 03"
-                          f.btn_send_serial.PerformClick()
-                          Assert.True(UI.Pump(2000, Function() f.txt_serial_result.Text.Contains("04 10 1F")))
-                          ' Who-are-you goes out every second on its own: only other frames count.
-                          Dim others As Func(Of Integer) = Function() Count(a.Log(), "CRC-8 frame") - Count(a.Log(), "09 4B 57 41 55")
-                          Dim before As Integer = others()
-                          For Each bad As String In {"", "zz", "4"}
-                              f.txt_serial_send.Text = bad
-                              f.btn_send_serial.PerformClick()
-                          Next
-                          UI.Pump(300)
-                          Assert.Equal(before, others())
-                      Finally
-                          f.chk_serial_direct.Checked = False
-                          f.chk_read.Checked = False
-                      End Try
-                      Assert.True(f.timer_read_serial_fast.Enabled)
-                  End Sub)
+                              f.chk_read.Visible = True
+                              f.chk_read.Checked = True
+                              Try
+                                  f.btn_send_serial.Visible = True
+                                  f.txt_serial_send.Text = "4B 50 33 54 10 00 05"
+                                  f.btn_send_serial.PerformClick()
+                                  Assert.True(UI.Pump(2000, Function() f.txt_serial_result.Text.Contains("4B 50 33 54 20 4F 4B")))
+                                  Assert.Contains("CRC-8 frame: 09 4B 50 33 54 10 00 05 ", a.Log())
+                                  f.chk_serial_direct.Checked = True
+                                  f.txt_serial_send.Text = "02 56 53 00 00 00 00 03"
+                                  f.btn_send_serial.PerformClick()
+                                  Assert.True(UI.Pump(2000, Function() f.txt_serial_result.Text.Contains("04 10 1F")))
+                                  ' Who-are-you goes out every second on its own: only other frames count.
+                                  Dim others As Func(Of Integer) = Function() Count(a.Log(), "CRC-8 frame") - Count(a.Log(), "09 4B 57 41 55")
+                                  Dim before As Integer = others()
+                                  For Each bad As String In {"", "zz", "4"}
+                                      f.txt_serial_send.Text = bad
+                                      f.btn_send_serial.PerformClick()
+                                  Next
+                                  UI.Pump(300)
+                                  Assert.Equal(before, others())
+                              Finally
+                                  f.chk_serial_direct.Checked = False
+                                  f.chk_read.Checked = False
+                              End Try
+                              Assert.True(f.timer_read_serial_fast.Enabled)
+                          End Sub)
     End Sub
 
     <Fact>
     Public Sub AutoSend_RepeatsTheCommandUntilUnticked()
         Adapter.Connected(Sub(f, a)
-                      f.txt_serial_send.Text = "4B 50 33 54 10 00 05"
-                      f.chk_send_repeat.Visible = True
-                      f.chk_send_repeat.Checked = True
-                      Assert.True(UI.Pump(3000, Function() Count(a.Log(), "09 4B 50 33 54") >= 3))
-                      f.chk_send_repeat.Checked = False
-                      UI.Pump(200)
-                      Dim sent As Integer = Count(a.Log(), "09 4B 50 33 54")
-                      UI.Pump(500)
-                      Assert.Equal(sent, Count(a.Log(), "09 4B 50 33 54"))
-                  End Sub)
+                              f.txt_serial_send.Text = "4B 50 33 54 10 00 05"
+                              f.chk_send_repeat.Visible = True
+                              f.chk_send_repeat.Checked = True
+                              Assert.True(UI.Pump(3000, Function() Count(a.Log(), "09 4B 50 33 54") >= 3))
+                              f.chk_send_repeat.Checked = False
+                              UI.Pump(200)
+                              Dim sent As Integer = Count(a.Log(), "09 4B 50 33 54")
+                              UI.Pump(500)
+                              Assert.Equal(sent, Count(a.Log(), "09 4B 50 33 54"))
+                          End Sub)
     End Sub
 
     <Fact>
     Public Sub Dpc20PinControls_SendTheirCommandOnce_WithACorrectCrc8()
         Adapter.Connected(Sub(f, a)
-                      For Each c As CheckBox In {f.chk_3pin_tx_inv, f.chk_3pin_rx_inv, f.chk_3pin_break, f.chk_3pin_tx_on, f.chk_3pin_tx_off, f.chk_9xxx}
-                          c.Checked = True
-                      Next
-                      f.chk_3pin_tx_inv.Checked = False
-                      For Each b As Button In {f.btn_pin3_pwm_input, f.btn_pin4_pwm_input, f.btn_connect_9xxx}
-                          b.Visible = True
-                          b.PerformClick()
-                      Next
-                      UI.Pump(300)
-                      Dim log As String = a.Log()
-                      ' The stand-in logs a CRC-8 frame only when its CRC-8 is right.
-                      For Each frame As String In {"4B 50 33 49 01", "4B 50 33 52 01", "4B 50 33 42 01", "4B 50 33 4F 01", "4B 50 33 46 01", "4B 50 33 39 01", "4B 50 33 49 00", "4B 50 33 50", "4B 50 34 50", "4B 50 33 43 09"}
-                          Assert.Equal(1, Count(log, "CRC-8 frame: 09 " & frame & " "))
-                      Next
-                  End Sub)
+                              For Each c As CheckBox In {f.chk_3pin_tx_inv, f.chk_3pin_rx_inv, f.chk_3pin_break, f.chk_3pin_tx_on, f.chk_3pin_tx_off, f.chk_9xxx}
+                                  c.Checked = True
+                              Next
+                              f.chk_3pin_tx_inv.Checked = False
+                              For Each b As Button In {f.btn_pin3_pwm_input, f.btn_pin4_pwm_input, f.btn_connect_9xxx}
+                                  b.Visible = True
+                                  b.PerformClick()
+                              Next
+                              UI.Pump(300)
+                              Dim log As String = a.Log()
+                              ' The stand-in logs a CRC-8 frame only when its CRC-8 is right.
+                              For Each frame As String In {"4B 50 33 49 01", "4B 50 33 52 01", "4B 50 33 42 01", "4B 50 33 4F 01", "4B 50 33 46 01", "4B 50 33 39 01", "4B 50 33 49 00", "4B 50 33 50", "4B 50 34 50", "4B 50 33 43 09"}
+                                  Assert.Equal(1, Count(log, "CRC-8 frame: 09 " & frame & " "))
+                              Next
+                          End Sub)
     End Sub
 
     <Fact>
     Public Sub AutoPwmTests_StepThePulseWidth_UntilUnticked()
         Adapter.Connected(Sub(f, a)
-                      For Each c As CheckBox In {f.chk_3pin_pwm_test, f.chk_4pin_pwm_test}
-                          c.Checked = True
-                          Assert.True(UI.Pump(5000, Function() Count(a.Log(), "09 4B 50 " & If(c Is f.chk_3pin_pwm_test, "33", "34") & " 54") >= 4))
-                          c.Checked = False
-                      Next
-                      Dim log As String = a.Log()
-                      For Each width As String In {"40 1F 14", "70 17 14", "A0 0F 14"}   ' 2000, 1500, 1000 us
-                          Assert.Contains("09 4B 50 33 54 " & width, log)
-                          Assert.Contains("09 4B 50 34 54 " & width, log)
-                      Next
-                      UI.Pump(200)
-                      Dim sent As Integer = Count(a.Log(), "09 4B 50")
-                      UI.Pump(1200)
-                      Assert.Equal(sent, Count(a.Log(), "09 4B 50"))
-                  End Sub)
+                              For Each c As CheckBox In {f.chk_3pin_pwm_test, f.chk_4pin_pwm_test}
+                                  c.Checked = True
+                                  Assert.True(UI.Pump(5000, Function() Count(a.Log(), "09 4B 50 " & If(c Is f.chk_3pin_pwm_test, "33", "34") & " 54") >= 4))
+                                  c.Checked = False
+                              Next
+                              Dim log As String = a.Log()
+                              For Each width As String In {"40 1F 14", "70 17 14", "A0 0F 14"}   ' 2000, 1500, 1000 us
+                                  Assert.Contains("09 4B 50 33 54 " & width, log)
+                                  Assert.Contains("09 4B 50 34 54 " & width, log)
+                              Next
+                              UI.Pump(200)
+                              Dim sent As Integer = Count(a.Log(), "09 4B 50")
+                              UI.Pump(1200)
+                              Assert.Equal(sent, Count(a.Log(), "09 4B 50"))
+                          End Sub)
     End Sub
 
     <Fact>
     Public Sub Connect57_TriesUntilTheServoAnswers_ThenShowsConnected()
         Adapter.Connected(Sub(f, a)
-                      f.chk_connect_57.Checked = True
-                      Assert.True(UI.Pump(3000, Function() Not f.timer_57_connecting.Enabled))
-                      Assert.Equal(Color.Blue, f.btn_connected.BackColor)
-                      Assert.Contains("5/7xxx connected: try 1, 0 ms disconnected", UI.LogText())
-                      f.chk_connect_57.Checked = False
-                  End Sub)
+                              f.chk_connect_57.Checked = True
+                              Assert.True(UI.Pump(3000, Function() Not f.timer_57_connecting.Enabled))
+                              Assert.Equal(Color.Blue, f.btn_connected.BackColor)
+                              Assert.Contains("5/7xxx connected: try 1, 0 ms disconnected", UI.LogText())
+                              f.chk_connect_57.Checked = False
+                          End Sub)
         UI.Run(Sub()
                    ' With no adapter to answer, it keeps trying.
                    Dim f As frmMain = UI.Main()

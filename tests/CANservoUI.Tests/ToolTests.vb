@@ -9,46 +9,51 @@ Public Class ToolTests
     <Fact>
     Public Sub ScanWithUidSearch_FindsTheUid_AndItsRowOpensFrmUUID()
         Adapter.Connected(Sub(f, a)
-                      f.chk_uid_search.Checked = True
-                      f.chk_all_uid.Checked = True
-                      Try
-                          f.btn_Scan.PerformClick()
-                      Finally
-                          f.chk_uid_search.Checked = False
-                          f.chk_all_uid.Checked = False
-                      End Try
-                      Dim row = f.ListServo.Items(0).SubItems
-                      Assert.Equal("1", row(s_list_all.index_of_servo_id).Text)
-                      Assert.Equal("16", row(s_list_all.index_of_node_id).Text)
-                      Assert.True(UI.Pump(2000, Function() f.ListUUID.Items.Count = 1))
-                      Assert.Equal(UID, f.ListUUID.Items(0).SubItems(1).Text)
-                      Dim shown As String = Nothing
-                      UI.OnDialog(Of frmUUID)(Sub(d)
-                                                  shown = d.txt_uuid.Text & " / " & d.txt_servo_id.Text & " / " & d.txt_node_id.Text
-                                                  d.Close()
-                                              End Sub)
-                      f.ListUUID.Items(0).Selected = True
-                      UI.DoubleClick(f.ListUUID)
-                      Assert.Equal(UID & " / 1 / 16", shown)
-                  End Sub)
+                              f.chk_uid_search.Checked = True
+                              f.chk_all_uid.Checked = True
+                              Try
+                                  f.btn_Scan.PerformClick()
+                              Finally
+                                  f.chk_uid_search.Checked = False
+                                  f.chk_all_uid.Checked = False
+                              End Try
+                              Dim row = f.ListServo.Items(0).SubItems
+                              Assert.Equal("1", row(s_list_all.index_of_servo_id).Text)
+                              Assert.Equal("16", row(s_list_all.index_of_node_id).Text)
+                              Assert.True(UI.Pump(2000, Function() f.ListUUID.Items.Count = 1))
+                              Assert.Equal(UID, f.ListUUID.Items(0).SubItems(1).Text)
+                              Dim shown As String = Nothing
+                              UI.OnDialog(Of frmUUID)(Sub(d)
+                                                          shown = d.txt_uuid.Text & " / " & d.txt_servo_id.Text & " / " & d.txt_node_id.Text
+                                                          d.Close()
+                                                      End Sub)
+                              f.ListUUID.Items(0).Selected = True
+                              UI.DoubleClick(f.ListUUID)
+                              Assert.Equal(UID & " / 1 / 16", shown)
+                          End Sub)
     End Sub
 
     <Fact>
     Public Sub SeekWithAPrefix_GetsTheServosNextUidBytes()
         Adapter.Connected(Sub(f, a)
-                      UI.LogText()
-                      LogSendRecv = True
-                      Try
-                          f.text_uid.Text = "3A 10 5C 22"
-                          f.num_seek_uid_len.Value = 4
-                          f.num_magic_v1_3.Value = 129
-                          f.btn_send_seek_uid.Visible = True
-                          f.btn_send_seek_uid.PerformClick()
-                          Assert.True(UI.Pump(2000, Function() UI.LogText().Contains("A:7FF 4B 81 9E 01 47 B3")))
-                      Finally
-                          LogSendRecv = False
-                      End Try
-                  End Sub)
+                              UI.LogText()
+                              LogSendRecv = True
+                              Try
+                                  f.text_uid.Text = "3A 10 5C 22"
+                                  f.num_seek_uid_len.Value = 4
+                                  f.num_magic_v1_3.Value = 129
+                                  f.btn_send_seek_uid.Visible = True
+                                  f.btn_send_seek_uid.PerformClick()
+                                  Assert.True(UI.Pump(2000, Function() UI.LogText().Contains("A:7FF 4B 81 9E 01 47 B3")))
+                                  ' Auto Send Seek sends it again and again, a burst a tick.
+                                  Dim replies As Func(Of Integer) = Function() Text.RegularExpressions.Regex.Matches(UI.LogText(), "A:7FF 4B 81 9E").Count
+                                  f.chk_auto_uid_seek_test.Checked = True
+                                  Assert.True(UI.Pump(3000, Function() replies() > 2 * g_uid_search_send_count))
+                                  f.chk_auto_uid_seek_test.Checked = False
+                              Finally
+                                  LogSendRecv = False
+                              End Try
+                          End Sub)
     End Sub
 
     <Fact>
@@ -69,11 +74,11 @@ Public Class ToolTests
     <Fact>
     Public Sub TestLong_ReadsTwoRegistersByUid_BothWaysInSeveralFrames()
         Adapter.Connected(Sub(f, a)
-                      f.text_uid.Text = UID
-                      f.btn_test_long_msg.Visible = True
-                      f.btn_test_long_msg.PerformClick()
-                      Assert.True(UI.Pump(2000, Function() UI.LogText().Contains("ZUv2: UID[" & UID & "]A1=0x32(50) V1=0x1(1)A2=0x3E(62) V2=0x10(16)")))
-                  End Sub)
+                              f.text_uid.Text = UID
+                              f.btn_test_long_msg.Visible = True
+                              f.btn_test_long_msg.PerformClick()
+                              Assert.True(UI.Pump(2000, Function() UI.LogText().Contains("ZUv2: UID[" & UID & "]A1=0x32(50) V1=0x1(1)A2=0x3E(62) V2=0x10(16)")))
+                          End Sub)
     End Sub
 
     <Fact>
@@ -117,17 +122,17 @@ Public Class ToolTests
     <Fact>
     Public Sub Extreme_StepsTheServosTargetThroughNextPos()
         Adapter.Connected(Sub(f, a)
-                      f.num_extreme_test_interval_msec.Value = 50
-                      f.chk_auto_test.Visible = True
-                      Dim start As Integer = v_pos
-                      f.chk_auto_test.Checked = True
-                      Try
-                          Assert.True(UI.Pump(2000, Function() v_pos = ((start + 1) And 3)))
-                      Finally
-                          f.chk_auto_test.Checked = False
-                      End Try
-                      Assert.Equal(v_position, f.Read_Value(30, xProtocol.xCAN20A, 1, 16))
-                      Assert.NotEqual(0, v_position)
-                  End Sub)
+                              f.num_extreme_test_interval_msec.Value = 50
+                              f.chk_auto_test.Visible = True
+                              Dim start As Integer = v_pos
+                              f.chk_auto_test.Checked = True
+                              Try
+                                  Assert.True(UI.Pump(2000, Function() v_pos = ((start + 1) And 3)))
+                              Finally
+                                  f.chk_auto_test.Checked = False
+                              End Try
+                              Assert.Equal(v_position, f.Read_Value(30, xProtocol.xCAN20A, 1, 16))
+                              Assert.NotEqual(0, v_position)
+                          End Sub)
     End Sub
 End Class
