@@ -32,12 +32,12 @@ Public Class SimServo
     Public Const DRONECAN_REPLY_ID As UInteger = &H3F300UI
     Public Shared ReadOnly Speeds() As Integer = {1000, 800, 750, 500, 400, 250, 200, 150, 125}
 
-    Public Reg(1023) As UShort
+    Private Reg(1023) As UShort
     Private flash(1023) As UShort
     Private factory(1023) As UShort
     Private window As New Dictionary(Of Integer, Byte)
     Private flash_file As String
-    Public UID(15) As Byte
+    Private UID(15) As Byte
     Private rx_long As New List(Of Byte)
     Private rx_frames As Integer
     Private tx_seq As Integer
@@ -48,9 +48,10 @@ Public Class SimServo
     Private Shared ReadOnly UnlockKeys() As UShort = {&H9C9C, &H9C51, &H9C85}
     Private unlock_step As Integer
     Private pot_collect As Boolean
-    Public PotPoints As New List(Of UShort())
+    Private PotPoints As New List(Of UShort())
     Private autocal_ms As Integer = 1000
     Private autocal_fail As Boolean
+    Private autocal_since As Date = Date.MaxValue
 
     ' The factory unlock on 114 (20052, then 7934 for level 2) lets 112 = 0F0F save the factory
     ' copy; registers listed in "fixed" keep their value whatever is written.
@@ -62,14 +63,13 @@ Public Class SimServo
     ' and F2 ("IF" inquiry, "ER" erase, "WB" and "WD" write, "EX" exit). The image received is
     ' kept in the settings file's name with ".image"; its first 32 bytes are its info block. With
     ' fw_stop_after the servo stops answering once it holds that many bytes of a new image.
-    Public Image As New List(Of Byte)
+    Private Image As New List(Of Byte)
     Private image_file As String
     Private fw_stop_after As Integer = Integer.MaxValue
     Private fw_new() As Byte
     Private fw_name() As Byte
     Private boot As Boolean
     Private boot_id As UInteger
-    Private autocal_since As Date = Date.MaxValue
 
     ' What the servo goes by until its next reset: a protocol or ID written and saved takes effect
     ' at the reset, as on the device.
