@@ -8,6 +8,19 @@ Partial Public Class frmMain
         g_dpc_can.Scan(XSerialPort, g_multi_packet.list_of_uid)
     End Sub
 
+    ''' <summary>
+    ''' A frame the background receive decodes no further: as a two-register reply ("V") its decode
+    ''' ends a trim search, and the parameter windows whose Show1 is open take its values.
+    ''' </summary>
+    Public Sub recv_two_registers(ByRef M As CanMsgC)
+        Dim c_msg As New c_return_message
+        c_msg.get_data_from_return_message(M, False, 2, M.CAN_DATA(2), M.CAN_DATA(5))
+        If c_msg.count < 2 Or a_param_win Is Nothing Then Exit Sub
+        For Each w As frmParam In a_param_win
+            If w IsNot Nothing AndAlso w.xShow1Form IsNot Nothing Then w.recvData(c_msg.a_id, M.getID, c_msg.a_addr(0), c_msg.a_data(0), c_msg.a_addr(1), c_msg.a_data(1))
+        Next
+    End Sub
+
     Private Sub btnPeakCAN_Click(sender As Object, e As EventArgs) Handles btnPeakCAN.Click
         frmPeakCAN.Show()
         frmPeakCAN.BringToFront()

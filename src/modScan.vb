@@ -479,6 +479,7 @@ Public Class c_scan_paring
         scan_begin(cbuf, a_serialport)
         While scan_loop(cbuf)
             cbuf.parse_packet(list)
+            If cbuf.fMsg Then frmMain.recv_two_registers(cbuf.Msg)
         End While
         scan_end(cbuf)
 

@@ -271,20 +271,20 @@ Public Class SimServo
         End If
         If f.Ext <> (Protocol = 1) OrElse (f.ID <> 0 AndAlso f.ID <> NodeID) OrElse d.Length < 4 Then Return replies
         If Not ForMe(d(1)) Then Return replies
-        Dim reply_id As UInteger = NodeID + 1UI
+        ' Replies go out on the node ID, the one ID that every reader of the program takes.
         Select Case d(0)
             Case &H96
                 If d.Length = 5 AndAlso d(3) = 0 AndAlso d(4) = Sum(d, 1, 3) Then
                     Dim v As UShort = Read(d(2))
                     Dim r() As Byte = {&H69, ServoID, d(2), 2, CByte(v And &HFF), CByte(v >> 8), 0}
                     r(6) = Sum(r, 1, 5)
-                    replies.Add(New Frame(reply_id, f.Ext, r))
+                    replies.Add(New Frame(NodeID, f.Ext, r))
                 ElseIf d.Length = 7 AndAlso d(3) = 2 AndAlso d(6) = Sum(d, 1, 5) Then
                     Write(d(2), CUShort(d(4) Or (CInt(d(5)) << 8)))
                 End If
             Case &H52 ' "R": two registers, answered by "V"
                 Dim v1 As UShort = Read(d(2)), v2 As UShort = Read(d(3))
-                replies.Add(New Frame(reply_id, f.Ext, {&H56, ServoID, d(2), CByte(v1 And &HFF), CByte(v1 >> 8), d(3), CByte(v2 And &HFF), CByte(v2 >> 8)}))
+                replies.Add(New Frame(NodeID, f.Ext, {&H56, ServoID, d(2), CByte(v1 And &HFF), CByte(v1 >> 8), d(3), CByte(v2 And &HFF), CByte(v2 >> 8)}))
             Case &H57 ' "W": two registers
                 If d.Length = 8 Then
                     Write(d(2), CUShort(d(3) Or (CInt(d(4)) << 8)))

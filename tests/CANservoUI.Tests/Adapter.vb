@@ -72,6 +72,27 @@ Public Class Adapter
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The parameter window of the stand-in's servo, opened from the scanned list as a user opens
+    ''' it.
+    ''' </summary>
+    Public Shared Sub ParamWindow(body As Action(Of frmMain, frmParam, Adapter), ParamArray servo() As String)
+        Adapter.Connected(Sub(f, a)
+                              f.btn_Scan.PerformClick()
+                              f.ListServo.Items(0).Selected = True
+                              UI.DoubleClick(f.ListServo)
+                              Dim p As frmParam = Application.OpenForms.OfType(Of frmParam)().First()
+                              Try
+                                  Assert.True(UI.Pump(10000, Function() p.ListParam.Items.Count > 10))
+                                  UI.LogText()
+                                  Global.CANservo_UI.My.MyProject.Forms.frmLog.txt_log.Clear()
+                                  body(f, p, a)
+                              Finally
+                                  p.Close()
+                              End Try
+                          End Sub, servo)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Shell("--stop """ & Dir & """")
     End Sub

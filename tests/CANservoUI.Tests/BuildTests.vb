@@ -47,7 +47,7 @@ Public Class BuildTests
     Public Sub Peak_ConnectsThroughItsWindow_AndItsScanFindsTheServo()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "peak-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(dir)
-        Environment.SetEnvironmentVariable("SERVO", Adapter.ServoSettings(dir, "50=3", "62=21"))
+        Environment.SetEnvironmentVariable("SERVO", Adapter.ServoSettings(dir, "50=3", "62=22"))
         UI.Run(Sub()
                    Dim f As frmMain = UI.Main()
                    f.btnPeakCAN.Visible = True   ' as [DEVICE] PEAK-CAN-FD shows it
@@ -70,7 +70,7 @@ Public Class BuildTests
                        Dim row = f.ListServo.Items(0).SubItems
                        Assert.Equal("CAN 2.0A", row(s_list_all.index_of_protocol).Text)
                        Assert.Equal("3", row(s_list_all.index_of_servo_id).Text)
-                       Assert.Equal("21", row(s_list_all.index_of_node_id).Text)
+                       Assert.Equal("22", row(s_list_all.index_of_node_id).Text)
                    Finally
                        p.btn_disconnect.PerformClick()
                        p.Close()

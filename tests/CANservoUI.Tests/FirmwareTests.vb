@@ -5,27 +5,6 @@ Imports System.Security.Cryptography
 ''' The two firmware updates the parameter window starts, through the simulated servo.
 ''' </summary>
 Public Class FirmwareTests
-    ''' <summary>
-    ''' The parameter window of the stand-in's servo, opened from the scanned list as a user opens
-    ''' it.
-    ''' </summary>
-    Private Shared Sub ParamWindow(body As Action(Of frmMain, frmParam, Adapter), ParamArray servo() As String)
-        Adapter.Connected(Sub(f, a)
-                              f.btn_Scan.PerformClick()
-                              f.ListServo.Items(0).Selected = True
-                              UI.DoubleClick(f.ListServo)
-                              Dim p As frmParam = Application.OpenForms.OfType(Of frmParam)().First()
-                              Try
-                                  Assert.True(UI.Pump(10000, Function() p.ListParam.Items.Count > 10))
-                                  UI.LogText()
-                                  Global.CANservo_UI.My.MyProject.Forms.frmLog.txt_log.Clear()
-                                  body(f, p, a)
-                              Finally
-                                  p.Close()
-                              End Try
-                          End Sub, servo)
-    End Sub
-
     Private Shared Function Firmware(n As Integer) As Byte()
         Dim d(n - 1) As Byte
         Call New Random(n).NextBytes(d)
@@ -57,7 +36,7 @@ Public Class FirmwareTests
 
     <Fact>
     Public Sub InApp_TheServoAsksForTheFilePieceByPiece_AndKeepsIt()
-        ParamWindow(Sub(f, p, a)
+        Adapter.ParamWindow(Sub(f, p, a)
                         Dim fw() As Byte = Firmware(3000)
                         UI.OnFileDialog(p.opendialog_firmware_update, TempFile(fw, ".bin"))
                         p.btn_frimware_update_in_app.PerformClick()
@@ -72,7 +51,7 @@ Public Class FirmwareTests
 
     <Fact>
     Public Sub ViaBootloader_ErasesWritesAndChecksTheImage()
-        ParamWindow(Sub(f, p, a)
+        Adapter.ParamWindow(Sub(f, p, a)
                         Dim app() As Byte = Firmware(3000)
                         UI.OnFileDialog(p.opendialog_firmware_update, TempFile(Xhy(f, app), ".xhy"))
                         p.btn_firmware_update_via_bootloader.PerformClick()
@@ -90,7 +69,7 @@ Public Class FirmwareTests
 
     <Fact>
     Public Sub ViaBootloader_AFileWhoseCheckFails_IsRefused()
-        ParamWindow(Sub(f, p, a)
+        Adapter.ParamWindow(Sub(f, p, a)
                         Dim shown As String = Nothing
                         Dim file As String = TempFile(Xhy(f, Firmware(3000), broken:=True), ".xhy")
                         UI.OnFileDialog(p.opendialog_firmware_update, file)
@@ -103,7 +82,7 @@ Public Class FirmwareTests
 
     <Fact>
     Public Sub ViaBootloader_AServoThatStopsAnsweringHalfWay_EndsInTheFailure()
-        ParamWindow(Sub(f, p, a)
+        Adapter.ParamWindow(Sub(f, p, a)
                         UI.OnFileDialog(p.opendialog_firmware_update, TempFile(Xhy(f, Firmware(3000)), ".xhy"))
                         p.btn_firmware_update_via_bootloader.PerformClick()
                         Dim log As String = UI.LogText()

@@ -2,7 +2,7 @@ Imports System.IO
 
 ''' <summary>
 ''' The main window's parameter-file jobs ([SPECIAL] PARAM): load a file, write it to the servo,
-''' read it back and save it, against the serial-adapter stand-in.
+''' read it back and save it; and its trim and zero panel, against the serial-adapter stand-in.
 ''' </summary>
 Public Class ParamFileTests
     Private Const GOOD As String = "MODEL,T1" & vbCrLf & "116,1100" & vbCrLf & "50,1" & vbCrLf & "62,16" & vbCrLf & "204,1234" & vbCrLf & "0xCE,77" & vbCrLf
@@ -107,6 +107,23 @@ Public Class ParamFileTests
                      Assert.Contains("204,0" & vbCrLf, File.ReadAllText(saved & ".fac"))
                      Assert.Contains("--> OK", Load(f, saved))
                      Assert.Contains("204 = 4321 (0x10E1)", f.text_load_param.Text)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TrimAndZero_FindsThePosition_AndPlus4WritesItPlus4()
+        Selected(Sub(f, a)
+                     f.Write_Command(12, 5000)
+                     f.chk_trim_and_zero.Checked = True
+                     Try
+                         f.btn_trim_zero_start.PerformClick()
+                         Assert.True(UI.Pump(3000, Function() f.btn_trim_p1.Enabled))
+                         Assert.True(f.btn_trim_zero_end.Enabled)
+                         f.btn_trim_p1.PerformClick()
+                         Assert.Equal(5004, f.Read_Value(30))
+                     Finally
+                         f.chk_trim_and_zero.Checked = False
+                     End Try
                  End Sub)
     End Sub
 End Class

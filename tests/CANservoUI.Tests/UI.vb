@@ -124,4 +124,15 @@ Public Module UI
                               d.Close()
                           End Sub, Function(d) d.GetType().Name = "MessageBoxForm")
     End Sub
+
+    ''' <summary>
+    ''' Sets a switch in the ini as a user does by hand, and has the main window read the ini again;
+    ''' what the window shows is saved first, so it stays.
+    ''' </summary>
+    Public Sub IniSwitch(f As frmMain, section As String, key As String, value As String)
+        f.WriteRead_Params(True)
+        WriteRead_Value(True, section, key, value, "")
+        f.WriteRead_Params(False)
+        f.Update_Screen()
+    End Sub
 End Module
