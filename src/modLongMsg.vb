@@ -102,14 +102,16 @@ Module modLongMsg
                     Return 13 + n_data
                 End If
             End If
-            If xCMD("ZZTv", a_cmd) Then
-                If a_cmd.Count >= 10 Then
-                    Dim v_info As Integer = a_cmd(9)
-                    ' The low nibble of byte 9 is the item count. Each item is a 2-byte address, a
-                    ' 1-byte length, then that many bytes, so one item of length 4 ends at 10 + 3
-                    ' + 4 = 17.
+            If xCMD("ZZTv", a_cmd) Or xCMD("ZZTV", a_cmd) Then
+                ' "ZZTV" carries the 16-byte UID where "ZZTv" has the 5 ID bytes, so its items
+                ' start at 21 instead of 10.
+                Dim i_pos As Integer = If(xCMD("ZZTV", a_cmd), 21, 10)
+                If a_cmd.Count >= i_pos Then
+                    Dim v_info As Integer = a_cmd(i_pos - 1)
+                    ' The low nibble of the byte before the items is the item count. Each item is
+                    ' a 2-byte address, a 1-byte length, then that many bytes, so one item of
+                    ' length 4 ends at 10 + 3 + 4 = 17.
                     Dim n_item As Integer = v_info And &HF
-                    Dim i_pos As Integer = 10
                     For k = 0 To n_item - 1
                         If Not i_pos < a_cmd.Count Then Return -999
                         Dim reg_addr As Integer = a_cmd(i_pos) + a_cmd(i_pos + 1) * 256

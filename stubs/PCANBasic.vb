@@ -69,7 +69,7 @@ Public Class PCANBasic
                 Dim m As New TPCANMsgFD
                 m.ID = r.ID
                 m.MSGTYPE = If(r.Ext, TPCANMessageType.PCAN_MESSAGE_EXTENDED, TPCANMessageType.PCAN_MESSAGE_STANDARD)
-                m.DLC = CByte(r.Data.Length)
+                m.DLC = CByte(Array.FindIndex(lengths, Function(n) n >= r.Data.Length))
                 ReDim m.DATA(63)
                 r.Data.CopyTo(m.DATA, 0)
                 rx.Enqueue(m)

@@ -17,6 +17,7 @@ Public Class SimServo
 
     Public Const REG_SERVO_ID As Integer = 50
     Public Const REG_CAN_SPEED As Integer = 56
+    Public Const REG_NODE_ID_H As Integer = 60
     Public Const REG_NODE_ID As Integer = 62
     Public Const REG_RESET As Integer = 70
     Public Const REG_PROTOCOL As Integer = 106
@@ -62,14 +63,27 @@ Public Class SimServo
     ' with "ZSDF") or through the bootloader, which 114 = 7593 starts on the CAN ID written to F0
     ' and F2 ("IF" inquiry, "ER" erase, "WB" and "WD" write, "EX" exit). The image received is
     ' kept in the settings file's name with ".image"; its first 32 bytes are its info block. With
-    ' fw_stop_after the servo stops answering once it holds that many bytes of a new image.
+    ' fw_stop_after the servo stops answering once it holds that many bytes of a new image, and a
+    ' bootloader write so cut off leaves no valid image.
     Private Image As New List(Of Byte)
     Private image_file As String
     Private fw_stop_after As Integer = Integer.MaxValue
-    Private fw_new() As Byte
+    Private fw_app() As Byte
     Private fw_name() As Byte
+    Private fw_boot As List(Of Byte)
+    Private boot_cut As Boolean
     Private boot As Boolean
     Private boot_id As UInteger
+
+    ' The CAN-FD settings ("canfd=": clock in MHz, nominal prescaler, Q1 and Q2, data prescaler,
+    ' Q1 and Q2, the wait time low and high byte, the enable and return flags) and the clocks it
+    ' offers ("clocks=").
+    Private canfd(10) As Byte
+    Private clocks() As Byte = {}
+
+    ' Where a long message is answered: 2047 for a request on 2046, node ID + 5 for one on + 4.
+    Private reply_long_id As UInteger
+    Private reply_long_ext As Boolean
 
     ' What the servo goes by until its next reset: a protocol or ID written and saved takes effect
     ' at the reset, as on the device.
@@ -101,6 +115,9 @@ Public Class SimServo
                 fixed.UnionWith(value.Split(","c).Select(Function(x) CInt(x)))
             ElseIf key = "uid" Then
                 UID = value.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) Convert.ToByte(x, 16)).ToArray()
+            ElseIf key = "canfd" OrElse key = "clocks" Then
+                Dim b() As Byte = value.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) CByte(x)).ToArray()
+                If key = "clocks" Then clocks = b Else b.CopyTo(canfd, 0)
             ElseIf key.StartsWith("window.") Then
                 window(Convert.ToInt32(key.Substring(7), 16)) = CByte(Number(value))
             Else
@@ -147,7 +164,7 @@ Public Class SimServo
         unlock_step = 0
         Protocol = Reg(REG_PROTOCOL)
         SpeedKbps = Speeds(Math.Min(CInt(Reg(REG_CAN_SPEED)), Speeds.Length - 1))
-        NodeID = Reg(REG_NODE_ID)
+        NodeID = Reg(REG_NODE_ID) Or (CUInt(Reg(REG_NODE_ID_H)) << 16)
         ServoID = CByte(Reg(REG_SERVO_ID) And &HFF)
     End Sub
 
@@ -156,7 +173,7 @@ Public Class SimServo
     ''' </summary>
     Public Sub Write(addr As Integer, value As UShort)
         Dim unlocked As Boolean = (unlock_step = UnlockKeys.Length)
-        If fixed.Contains(addr) Then Return
+        If fixed.Contains(addr) OrElse addr < 0 OrElse addr >= Reg.Length Then Return
         Reg(addr) = value
         Select Case addr
             Case REG_RESET
@@ -209,6 +226,7 @@ Public Class SimServo
     End Function
 
     Public Function Read(addr As Integer) As UShort
+        If addr < 0 OrElse addr >= Reg.Length Then Return 0
         If addr = REG_AUTO_CALIB AndAlso autocal_ms > 0 AndAlso (Now - autocal_since).TotalMilliseconds >= autocal_ms Then
             ' Done: 0 when it has calibrated, FFFF when it has failed.
             autocal_since = Date.MaxValue
@@ -233,6 +251,36 @@ Public Class SimServo
         Return sid = 0 OrElse sid = ServoID
     End Function
 
+    ''' <summary>
+    ''' A request's node ID (4 bytes at node_at) and servo ID (at servo_at) name this servo.
+    ''' </summary>
+    Private Function ForIDs(m As List(Of Byte), node_at As Integer, servo_at As Integer) As Boolean
+        Return BitConverter.ToUInt32(m.ToArray(), node_at) = NodeID AndAlso ForMe(m(servo_at))
+    End Function
+
+    Private Shared Function U16(m As IList(Of Byte), at As Integer) As Integer
+        Return m(at) + m(at + 1) * 256
+    End Function
+
+    Private Shared Sub Add16(r As List(Of Byte), v As Integer)
+        r.Add(CByte(v And &HFF)) : r.Add(CByte((v >> 8) And &HFF))
+    End Sub
+
+    ''' <summary>
+    ''' A field of a register: the bit byte holds its first bit in the low nibble and its width in
+    ''' the high nibble, 0 for all 16.
+    ''' </summary>
+    Private Function GetField(addr As Integer, b As Byte) As Integer
+        Dim width As Integer = If(b >> 4 = 0, 16, b >> 4)
+        Return (Read(addr) >> (b And 15)) And ((1 << width) - 1)
+    End Function
+
+    Private Sub SetField(addr As Integer, b As Byte, v As Integer)
+        Dim width As Integer = If(b >> 4 = 0, 16, b >> 4)
+        Dim m As Integer = ((1 << width) - 1) << (b And 15)
+        Write(addr, CUShort(((Read(addr) And Not m) Or ((v << (b And 15)) And m)) And &HFFFF))
+    End Sub
+
     Private Shared Function Sum(d() As Byte, first As Integer, last As Integer) As Byte
         Dim s As Integer = 0
         For i As Integer = first To last
@@ -248,11 +296,15 @@ Public Class SimServo
         Dim replies As New List(Of Frame)
         If kbps <> SpeedKbps Then Return replies
         Dim d() As Byte = f.Data
+        ' A CAN-FD frame of more than 8 bytes starts with the length of its data.
+        If d.Length > 8 Then d = d.Skip(1).Take(d(0)).ToArray()
         If boot Then
             If Not f.Ext AndAlso f.ID = boot_id Then Bootloader(d, replies)
             Return replies
         End If
-        If Not f.Ext AndAlso f.ID = LONG_REQUEST_ID Then
+        If (Not f.Ext AndAlso f.ID = LONG_REQUEST_ID) OrElse (f.Ext = (Protocol = 1) AndAlso f.ID = NodeID + 4UI) Then
+            reply_long_id = If(f.ID = LONG_REQUEST_ID, LONG_REPLY_ID, NodeID + 5UI)
+            reply_long_ext = f.Ext
             Dim msg As List(Of Byte) = LongFrame(d)
             If msg IsNot Nothing Then LongCommand(msg, replies)
             Return replies
@@ -290,6 +342,25 @@ Public Class SimServo
                     Write(d(2), CUShort(d(3) Or (CInt(d(4)) << 8)))
                     Write(d(5), CUShort(d(6) Or (CInt(d(7)) << 8)))
                 End If
+            Case &H67, &H6F, &H70 ' V1.2 by 16-bit address: "g" reads, "p" writes, "o" writes and reads; read back as "y"
+                If d(0) <> &H67 AndAlso d.Length = 6 Then Write(U16(d, 2), CUShort(U16(d, 4)))
+                If d(0) <> &H70 Then
+                    Dim r As New List(Of Byte) From {&H79, ServoID, d(2), d(3)}
+                    Add16(r, Read(U16(d, 2)))
+                    replies.Add(New Frame(NodeID, f.Ext, r.ToArray()))
+                End If
+            Case &H47, &H4F, &H50 ' V1.2, two registers 1 to 64 apart: "G", "P", "O" likewise, read back as "Y"
+                Dim a1 As Integer = d(2) + (d(3) And 3) * 256
+                Dim a2 As Integer = a1 + (d(3) >> 2) + 1
+                If d(0) <> &H47 AndAlso d.Length = 8 Then
+                    Write(a1, CUShort(U16(d, 4)))
+                    Write(a2, CUShort(U16(d, 6)))
+                End If
+                If d(0) <> &H50 Then
+                    Dim r As New List(Of Byte) From {&H59, ServoID, d(2), d(3)}
+                    Add16(r, Read(a1)) : Add16(r, Read(a2))
+                    replies.Add(New Frame(NodeID, f.Ext, r.ToArray()))
+                End If
         End Select
         Return replies
     End Function
@@ -317,8 +388,9 @@ Public Class SimServo
     End Function
 
     ''' <summary>
-    ''' A long message back to the program on ID 2047: 7 data bytes and a control byte a frame,
-    ''' the toggle set in the first, a CRC16 after the data when it takes more than one frame.
+    ''' A long message back to the program on 2047 (or node ID + 5): 7 data bytes and a control
+    ''' byte a frame, the toggle set in the first, a CRC16 after the data when it takes more than
+    ''' one frame.
     ''' </summary>
     Private Sub LongReply(msg As List(Of Byte), replies As List(Of Frame))
         Dim data As New List(Of Byte)(msg)
@@ -330,7 +402,7 @@ Public Class SimServo
         For i As Integer = 0 To data.Count - 1 Step 7
             Dim n As Integer = Math.Min(7, data.Count - i)
             Dim ctrl As Integer = tx_seq Or If(toggle, &H20, 0) Or If(i = 0, &H80, 0) Or If(i + n = data.Count, &H40, 0)
-            replies.Add(New Frame(LONG_REPLY_ID, False, data.Skip(i).Take(n).Concat({CByte(ctrl)}).ToArray()))
+            replies.Add(New Frame(reply_long_id, reply_long_ext, data.Skip(i).Take(n).Concat({CByte(ctrl)}).ToArray()))
             toggle = Not toggle
         Next
         tx_seq = (tx_seq + 1) And &H1F
@@ -372,7 +444,7 @@ Public Class SimServo
         Dim cmd As String = Text.Encoding.ASCII.GetString(d, 0, 2)
         Select Case cmd
             Case "IF"
-                If fw_new IsNot Nothing AndAlso fw_new.Length >= fw_stop_after Then Return
+                If boot_cut Then Return
                 Dim info As New List(Of Byte) From {CByte(If(Image.Count >= 32, &HCC, 0))}
                 info.AddRange(Image.Concat(New Byte(31) {}).Take(32))
                 For i As Integer = 0 To info.Count - 1 Step 6
@@ -382,14 +454,18 @@ Public Class SimServo
             Case "ER"
                 Image.Clear()
             Case "WB"
-                fw_new = New Byte() {}
+                fw_boot = New List(Of Byte)
+                boot_cut = False
             Case "WD"
-                If fw_new Is Nothing OrElse fw_new.Length >= fw_stop_after Then Return
-                fw_new = fw_new.Concat(d.Skip(2)).ToArray()
-                Image = New List(Of Byte)(fw_new)
+                If fw_boot Is Nothing OrElse boot_cut Then Return
+                boot_cut = (fw_boot.Count >= fw_stop_after)
+                If boot_cut Then Return
+                fw_boot.AddRange(d.Skip(2))
+                Image = New List(Of Byte)(fw_boot)
             Case "EX"
-                If fw_new IsNot Nothing Then Keep_Image(fw_new)
-                fw_new = Nothing
+                If fw_boot IsNot Nothing Then Keep_Image(If(boot_cut, New List(Of Byte), fw_boot))
+                fw_boot = Nothing
+                boot_cut = False
                 boot = False
                 Reset()
         End Select
@@ -412,33 +488,44 @@ Public Class SimServo
                 r.AddRange(Text.Encoding.ASCII.GetBytes("K")) : r.Add(msg(4))
                 r.AddRange(UID.Skip(prefix.Count).Take(4))
             End If
-        ElseIf Starts(msg, "ZUr2") AndAlso msg.Count = 24 AndAlso SameUID(msg, 4) Then
-            ' Two registers of the servo with this UID: "ZUv2", the UID, address and value twice.
-            r.AddRange(Text.Encoding.ASCII.GetBytes("ZUv2")) : r.AddRange(UID)
-            For Each at As Integer In {20, 22}
-                Dim a As Integer = msg(at) + msg(at + 1) * 256
-                Dim v As UShort = Read(a)
-                r.AddRange({msg(at), msg(at + 1), CByte(v And &HFF), CByte(v >> 8)})
-            Next
+        ElseIf Starts(msg, "ZU") AndAlso msg.Count >= 22 AndAlso "rwx".Contains(ChrW(msg(2))) AndAlso "12".Contains(ChrW(msg(3))) AndAlso SameUID(msg, 4) Then
+            ' By UID (V1.3): r reads, w writes, x writes and reads one or two registers (the 1 or
+            ' 2), 16-bit addresses after the UID with a value each to write; read back as "ZUv1" or
+            ' "ZUv2", the UID, then address and value.
+            Dim size As Integer = If(msg(2) = Asc("r"), 2, 4)
+            If msg.Count = 20 + (msg(3) - Asc("0")) * size Then
+                r.AddRange(Text.Encoding.ASCII.GetBytes("ZUv")) : r.Add(msg(3)) : r.AddRange(UID)
+                For at As Integer = 20 To msg.Count - 1 Step size
+                    If size = 4 Then Write(U16(msg, at), CUShort(U16(msg, at + 2)))
+                    Add16(r, U16(msg, at)) : Add16(r, Read(U16(msg, at)))
+                Next
+                If msg(2) = Asc("w") Then r.Clear()
+            End If
         ElseIf Starts(msg, "ZFWU") AndAlso msg.Count >= 13 AndAlso msg.Count = 13 + msg(12) AndAlso ForMe(msg(8)) Then
             ' An update in the application: it begins, then asks for the file from offset 0.
-            fw_new = New Byte(msg(9) + msg(10) * 256 + msg(11) * 65536 - 1) {}
+            fw_app = New Byte(msg(9) + msg(10) * 256 + msg(11) * 65536 - 1) {}
             fw_name = msg.Skip(13).ToArray()
             Status("(0000) Update: Begin", replies)
             AskFile(0, replies)
-        ElseIf Starts(msg, "ZSDF") AndAlso msg.Count > 12 AndAlso ForMe(msg(8)) AndAlso fw_new IsNot Nothing Then
-            ' A piece of the file: kept, then the next one is asked, or the image is checked.
+        ElseIf Starts(msg, "ZSDF") AndAlso msg.Count > 12 AndAlso ForMe(msg(8)) AndAlso fw_app IsNot Nothing Then
+            ' A piece of the file: kept, then the next one is asked, or the image is checked and
+            ' kept only when it checks out.
             Dim at As Integer = msg(9) + msg(10) * 256 + msg(11) * 65536
-            Dim n As Integer = Math.Min(msg.Count - 12, fw_new.Length - at)
-            msg.CopyTo(12, fw_new, at, n)
+            Dim n As Integer = Math.Min(msg.Count - 12, fw_app.Length - at)
+            msg.CopyTo(12, fw_app, at, n)
             If at + n > fw_stop_after Then Return
-            If at + n < fw_new.Length Then
+            If at + n < fw_app.Length Then
                 AskFile(at + n, replies)
             Else
                 Status("(0001) App image checking", replies)
+                Dim app() As Byte = AppImage(fw_app)
+                fw_app = Nothing
+                If app Is Nothing Then
+                    Status("(e011) Error: invalid app image", replies)
+                    Return
+                End If
                 Status("(0010) Valid app image", replies)
-                Keep_Image(fw_new)
-                fw_new = Nothing
+                Keep_Image(app)
                 Status("(0999) Update: Done", replies)
             End If
         ElseIf Starts(msg, "ZPST") AndAlso msg.Count = 11 AndAlso ForMe(msg(8)) Then
@@ -457,7 +544,107 @@ Public Class SimServo
             For Each pv As UShort() In items
                 r.AddRange(BitConverter.GetBytes(pv(0))) : r.AddRange(BitConverter.GetBytes(pv(1)))
             Next
+        ElseIf Starts(msg, "ZIDS") AndAlso msg.Count >= 24 AndAlso msg.Count <= 26 AndAlso SameUID(msg, 4) Then
+            ' New IDs for the servo with this UID, at once: the node ID, then the servo ID and the
+            ' protocol where they are given.
+            NodeID = BitConverter.ToUInt32(msg.ToArray(), 20)
+            Reg(REG_NODE_ID) = CUShort(NodeID And &HFFFF) : Reg(REG_NODE_ID_H) = CUShort(NodeID >> 16)
+            If msg.Count >= 25 Then ServoID = msg(24) : Reg(REG_SERVO_ID) = msg(24)
+            If msg.Count = 26 Then Protocol = msg(25) : Reg(REG_PROTOCOL) = msg(25)
+        ElseIf Starts(msg, "ZGUu") AndAlso msg.Count = 9 AndAlso ForIDs(msg, 4, 8) Then
+            ' The UID by IDs (V1.1): "ZUID", the UID, the IDs and the protocol.
+            r.AddRange(Text.Encoding.ASCII.GetBytes("ZUID")) : r.AddRange(UID) : r.AddRange(IDs()) : r.Add(CByte(Protocol))
+        ElseIf (Starts(msg, "ZUAL") AndAlso msg.Count = 4) OrElse (Starts(msg, "ZUGD") AndAlso msg.Count = 9 AndAlso ForIDs(msg, 4, 8)) Then
+            ' The UID (V1.3) of every servo, or by IDs: "ZUVD", the UID and the IDs.
+            r.AddRange(Text.Encoding.ASCII.GetBytes("ZUVD")) : r.AddRange(UID) : r.AddRange(IDs())
+        ElseIf (Starts(msg, "ZGuu") OrElse Starts(msg, "ZSuu") OrElse Starts(msg, "ZXuu") OrElse Starts(msg, "ZGid") OrElse Starts(msg, "ZSid") OrElse Starts(msg, "ZXid")) AndAlso msg.Count >= 11 Then
+            ' A register field (V1.1) by UID or by IDs, an 8-bit address and the bit byte: G reads,
+            ' S writes, X writes and reads; read back as "ZRuu" or "ZRid".
+            Dim byUID As Boolean = (msg(2) = Asc("u"))
+            Dim at As Integer = If(byUID, 20, 9)
+            If msg.Count = at + If(msg(1) = Asc("G"), 2, 4) AndAlso If(byUID, SameUID(msg, 4), ForIDs(msg, 4, 8)) Then
+                If msg(1) <> Asc("G") Then SetField(msg(at), msg(at + 1), U16(msg, at + 2))
+                r.AddRange(Text.Encoding.ASCII.GetBytes(If(byUID, "ZRuu", "ZRid"))) : r.AddRange(If(byUID, UID, IDs()))
+                r.AddRange({msg(at), msg(at + 1)}) : Add16(r, GetField(msg(at), msg(at + 1)))
+                If msg(1) = Asc("S") Then r.Clear()
+            End If
+        ElseIf msg.Count >= 6 AndAlso (Starts(msg, "ZK") OrElse Starts(msg, "Zk")) AndAlso "RWX".Contains(ChrW(msg(2))) AndAlso "12".Contains(ChrW(msg(3))) AndAlso ForMe(msg(4)) Then
+            ' A list of registers, V1.5 ("ZK") and V2.2 ("Zk"): R reads, W writes, X writes and
+            ' reads; 8-bit (1) or 16-bit (2) addresses after the servo ID and a count (for "Zk" with
+            ' the mode in its top two bits), a value each to write; read back as "ZKV" or "ZkV".
+            Dim w As Integer = msg(3) - Asc("0")
+            Dim size As Integer = w + If(msg(2) = Asc("R"), 0, 2)
+            Dim n As Integer = msg(5) And &H3F
+            If msg.Count = 6 + n * size Then
+                r.AddRange({msg(0), msg(1), CByte(Asc("V")), msg(3), ServoID, CByte((msg(5) And &HC0) Or n)})
+                For at As Integer = 6 To msg.Count - 1 Step size
+                    Dim a As Integer = If(w = 1, msg(at), U16(msg, at))
+                    If size > w Then Write(a, CUShort(U16(msg, at + w)))
+                    r.AddRange(msg.Skip(at).Take(w)) : Add16(r, Read(a))
+                Next
+                If msg(2) = Asc("W") Then r.Clear()
+            End If
+        ElseIf msg.Count >= 10 AndAlso (Starts(msg, "ZZTr") OrElse Starts(msg, "ZZTR") OrElse (Starts(msg, "Zb") AndAlso "RWX".Contains(ChrW(msg(2))) AndAlso "iu".Contains(ChrW(msg(3))))) Then
+            ' A list of registers, V1.9 ("ZZTr" by IDs, "ZZTR" by UID, reads only) and V2.1 ("Zb"
+            ' R, W or X, then "i" by IDs or "u" by UID, with a bit byte a record): 16-bit addresses
+            ' after a count byte (the mode in its top two bits), a value each to write; read back as
+            ' "ZZTv"/"ZZTV" with the value's length, 2, or as "ZbVi"/"ZbVu" with the bit byte.
+            Dim fZb As Boolean = (msg(1) = Asc("b"))
+            Dim byUID As Boolean = (msg(3) = Asc("R") OrElse msg(3) = Asc("u"))
+            Dim at As Integer = If(byUID, 20, 9)
+            Dim size As Integer = If(fZb, 3, 2) + If(fZb AndAlso msg(2) <> Asc("R"), 2, 0)
+            If msg.Count > at AndAlso msg.Count = at + 1 + (msg(at) And &H3F) * size AndAlso If(byUID, SameUID(msg, 4), ForIDs(msg, 4, 8)) Then
+                r.AddRange(Text.Encoding.ASCII.GetBytes(If(fZb, "ZbV" & ChrW(msg(3)), If(byUID, "ZZTV", "ZZTv"))))
+                r.AddRange(If(byUID, UID, IDs())) : r.Add(CByte((msg(at) And &HC0) Or (msg(at) And &H3F)))
+                For p As Integer = at + 1 To msg.Count - 1 Step size
+                    Dim b As Byte = If(fZb, msg(p + 2), CByte(0))
+                    If size = 5 Then SetField(U16(msg, p), b, U16(msg, p + 3))
+                    Add16(r, U16(msg, p)) : r.Add(If(fZb, b, CByte(2))) : Add16(r, GetField(U16(msg, p), b))
+                Next
+                If msg(2) = Asc("W") Then r.Clear()
+            End If
+        ElseIf Starts(msg, "Zc") AndAlso msg.Count >= 9 AndAlso ForIDs(msg, 5, 4) Then
+            ' The CAN-FD settings, the servo ID before the node ID: "ZcGL" asks the clocks,
+            ' answered "ZrRL"; "ZcGP" asks the settings, "ZcSP" sets them and "ZcSE" the enable
+            ' flag, answered "ZrRP" with the settings; "ZcCP" confirms them, answered "ZrRC" with
+            ' the return flag.
+            Dim ids() As Byte = {ServoID}.Concat(BitConverter.GetBytes(NodeID)).ToArray()
+            Dim cmd As String = Text.Encoding.ASCII.GetString(msg.ToArray(), 0, 4)
+            If cmd = "ZcSP" AndAlso msg.Count = 20 Then msg.CopyTo(9, canfd, 0, 11)
+            If cmd = "ZcSE" AndAlso msg.Count = 10 Then canfd(9) = msg(9)
+            If cmd = "ZcGL" Then
+                r.AddRange(Text.Encoding.ASCII.GetBytes("ZrRL")) : r.AddRange(ids) : r.Add(CByte(clocks.Length)) : r.AddRange(clocks)
+            ElseIf cmd = "ZcGP" OrElse cmd = "ZcSP" OrElse cmd = "ZcSE" Then
+                r.AddRange(Text.Encoding.ASCII.GetBytes("ZrRP")) : r.AddRange(ids) : r.AddRange(canfd)
+            ElseIf cmd = "ZcCP" Then
+                r.AddRange(Text.Encoding.ASCII.GetBytes("ZrRC")) : r.AddRange(ids) : r.Add(canfd(10))
+            End If
         End If
         If r.Count > 0 Then LongReply(r, replies)
     End Sub
+
+    ''' <summary>
+    ''' The application image in a file received, checked as the program checks an .xhy: an
+    ''' 11-byte tag ending in its format (003 or 004), "Y", the length of the info block (32 or
+    ''' more) and the block, the length of the image (256 or more, up to the hash) and the image,
+    ''' then a SHA-256 of all that. The file is the image itself or holds it after "APP:". Nothing
+    ''' when no image checks out.
+    ''' </summary>
+    Private Shared Function AppImage(f() As Byte) As Byte()
+        Dim s As String = Text.Encoding.ASCII.GetString(f)
+        Dim app_at As Integer = s.IndexOf("APP:", StringComparison.Ordinal)
+        For start As Integer = 0 To f.Length - 50
+            If start > 0 AndAlso (app_at < 0 OrElse start < app_at) Then Continue For
+            Dim tag As String = s.Substring(start + 8, 4)
+            If tag <> "003Y" AndAlso tag <> "004Y" Then Continue For
+            Dim info As Integer = U16(f, start + 12)
+            Dim at As Integer = start + 14 + info
+            If info < 32 OrElse at + 4 > f.Length Then Continue For
+            Dim n As Integer = BitConverter.ToInt32(f, at)
+            If n < 256 OrElse n < f.Length - at - 4 - 32 OrElse at + 4 + n > f.Length Then Continue For
+            Dim hash() As Byte = Security.Cryptography.SHA256.Create().ComputeHash(f, start, f.Length - start - 32)
+            If hash.SequenceEqual(f.Skip(f.Length - 32)) Then Return f.Skip(at + 4).Take(n).ToArray()
+        Next
+        Return Nothing
+    End Function
 End Class

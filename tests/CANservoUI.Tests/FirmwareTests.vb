@@ -35,17 +35,28 @@ Public Class FirmwareTests
     End Function
 
     <Fact>
-    Public Sub InApp_TheServoAsksForTheFilePieceByPiece_AndKeepsIt()
+    Public Sub InApp_TheServoAsksForTheFilePieceByPiece_AndKeepsTheImage()
         Adapter.ParamWindow(Sub(f, p, a)
-                        Dim fw() As Byte = Firmware(3000)
-                        UI.OnFileDialog(p.opendialog_firmware_update, TempFile(fw, ".bin"))
+                        Dim app() As Byte = Firmware(3000)
+                        UI.OnFileDialog(p.opendialog_firmware_update, TempFile(Xhy(f, app), ".xhy"))
                         p.btn_frimware_update_in_app.PerformClick()
                         Assert.True(UI.Pump(20000, Function() UI.LogText().Contains("(0999) Update: Done")))
                         Dim log As String = UI.LogText()
                         For Each stage As String In {"(0000) Update: Begin", "(0001) App image checking", "(0010) Valid app image"}
                             Assert.Contains(stage, log)
                         Next
-                        Assert.Equal(fw, File.ReadAllBytes(a.Settings & ".image"))
+                        Assert.Equal(app, File.ReadAllBytes(a.Settings & ".image"))
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub InApp_ADamagedFile_IsRefusedByTheServo_AndNotKept()
+        Adapter.ParamWindow(Sub(f, p, a)
+                        UI.OnFileDialog(p.opendialog_firmware_update, TempFile(Xhy(f, Firmware(3000), broken:=True), ".xhy"))
+                        p.btn_frimware_update_in_app.PerformClick()
+                        Assert.True(UI.Pump(20000, Function() UI.LogText().Contains("(e011) Error: invalid app image")))
+                        Assert.DoesNotContain("(0010) Valid app image", UI.LogText())
+                        Assert.False(File.Exists(a.Settings & ".image"))
                     End Sub)
     End Sub
 
@@ -83,13 +94,20 @@ Public Class FirmwareTests
     <Fact>
     Public Sub ViaBootloader_AServoThatStopsAnsweringHalfWay_EndsInTheFailure()
         Adapter.ParamWindow(Sub(f, p, a)
-                        UI.OnFileDialog(p.opendialog_firmware_update, TempFile(Xhy(f, Firmware(3000)), ".xhy"))
+                        Dim file As String = TempFile(Xhy(f, Firmware(3000)), ".xhy")
+                        UI.OnFileDialog(p.opendialog_firmware_update, file)
                         p.btn_firmware_update_via_bootloader.PerformClick()
                         Dim log As String = UI.LogText()
                         Assert.Contains("Write Done", log)
                         Assert.Contains("-> No Info", log)
                         Assert.Contains("Update F/W - Fail", log)
                         Assert.DoesNotContain("FW OK", log)
+                        ' The image cut off is no valid one: a second try writes it again.
+                        Global.CANservo_UI.My.MyProject.Forms.frmLog.txt_log.Clear()
+                        UI.OnFileDialog(p.opendialog_firmware_update, file)
+                        p.btn_firmware_update_via_bootloader.PerformClick()
+                        Assert.Contains("Invalid F/W", UI.LogText())
+                        Assert.DoesNotContain("Same FW", UI.LogText())
                     End Sub, "fw_stop_after=1200")
     End Sub
 End Class

@@ -42,4 +42,20 @@ Public Class ParamWindowTests
                                 End Try
                             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub CustomGetAndSet_OfARegisterAbove255_RoundTrip()
+        Adapter.ParamWindow(Sub(f, p, a)
+                                IniSwitch(f, "CUSTOM", "GETSET", "Yes")
+                                p.Update_Screen()
+                                Try
+                                    CustomSet(p, 300, 4321)
+                                    p.num_cus_data.Value = 0
+                                    p.btn_cus_get.PerformClick()
+                                    Assert.Equal(4321D, p.num_cus_data.Value)
+                                Finally
+                                    IniSwitch(f, "CUSTOM", "GETSET", "No")
+                                End Try
+                            End Sub)
+    End Sub
 End Class

@@ -7,7 +7,7 @@ Public Class ToolTests
 
 
     <Fact>
-    Public Sub ScanWithUidSearch_FindsTheUid_AndItsRowOpensFrmUUID()
+    Public Sub ScanWithUidSearch_FindsTheUid_AndFrmUUIDSetsNewIDs_ThatANewScanLists()
         Adapter.Connected(Sub(f, a)
                               f.chk_uid_search.Checked = True
                               f.chk_all_uid.Checked = True
@@ -25,11 +25,19 @@ Public Class ToolTests
                               Dim shown As String = Nothing
                               UI.OnDialog(Of frmUUID)(Sub(d)
                                                           shown = d.txt_uuid.Text & " / " & d.txt_servo_id.Text & " / " & d.txt_node_id.Text
+                                                          d.txt_servo_id.Text = "5"
+                                                          d.txt_node_id.Text = "40"
+                                                          d.btn_set_id_by_uuid.PerformClick()
                                                           d.Close()
                                                       End Sub)
                               f.ListUUID.Items(0).Selected = True
                               UI.DoubleClick(f.ListUUID)
                               Assert.Equal(UID & " / 1 / 16", shown)
+                              UI.Pump(300)
+                              f.btn_Scan.PerformClick()
+                              row = f.ListServo.Items(0).SubItems
+                              Assert.Equal("5", row(s_list_all.index_of_servo_id).Text)
+                              Assert.Equal("40", row(s_list_all.index_of_node_id).Text)
                           End Sub)
     End Sub
 

@@ -1,0 +1,185 @@
+''' <summary>
+''' The protocol windows ([DEBUG] PROTOCOL_TEST) and the CAN-FD window ([DEBUG] CAN_FD), against
+''' the simulated servo: each request gets its reply in the log, or in the window.
+''' </summary>
+Public Class ProtocolWindowTests
+    Private Const UID As String = "3A 10 5C 22 9E 01 47 B3 00 24 61 7F C8 0D 35 E2"
+
+    ''' <summary>
+    ''' The main window with the servo scanned and selected, and the window the switch shows opened
+    ''' by its button.
+    ''' </summary>
+    Private Shared Sub Opened(Of T As Form)(key As String, button As Func(Of frmMain, Button), body As Action(Of frmMain, T))
+        Adapter.Connected(Sub(f, a)
+                              IniSwitch(f, "DEBUG", key, "Yes")
+                              Try
+                                  f.btn_Scan.PerformClick()
+                                  f.ListServo.Items(0).Selected = True
+                                  button(f).PerformClick()
+                                  Dim w As T = Application.OpenForms.OfType(Of T)().First()
+                                  UI.LogText()
+                                  Try
+                                      body(f, w)
+                                  Finally
+                                      w.Close()
+                                  End Try
+                              Finally
+                                  IniSwitch(f, "DEBUG", key, "No")
+                              End Try
+                          End Sub)
+    End Sub
+
+    Private Shared Function Logged(text As String) As Boolean
+        Return UI.Pump(3000, Function() UI.LogText().Contains(text))
+    End Function
+
+    <Fact>
+    Public Sub CanFd_GetShowsTheServosSettings_AndSetThenGetTheNewOnes()
+        Opened(Of frmCANFD)("CAN_FD", Function(f) f.btn_can_fd,
+                            Sub(f, c)
+                                c.num_id1.Value = 1
+                                c.num_id2.Value = 16
+                                c.btn_get_custom_can_param.PerformClick()
+                                Assert.True(UI.Pump(3000, Function() c.textbox_CLK.Text = "80"))
+                                Assert.Equal({"2", "31", "8", "1", "15", "4", "1000"}, {c.textbox_Npre.Text, c.textbox_NQ1.Text, c.textbox_NQ2.Text, c.textbox_Dpre.Text, c.textbox_DQ1.Text, c.textbox_DQ2.Text, c.textbox_waittime.Text})
+                                c.textbox_NQ1.Text = "63"
+                                c.textbox_NQ2.Text = "16"
+                                c.chk_fReturn.Checked = True
+                                c.btn_set_custom_can_param.PerformClick()
+                                UI.Pump(300)
+                                c.btn_get_custom_can_param.PerformClick()
+                                Assert.Equal("", c.textbox_NQ1.Text)
+                                Assert.True(UI.Pump(3000, Function() c.textbox_NQ1.Text = "63"))
+                                Assert.Equal("16", c.textbox_NQ2.Text)
+                                Assert.True(c.chk_fReturn.Checked)
+                                Assert.False(c.chk_fEnable.Checked)
+                                c.btn_get_clock_list.PerformClick()
+                                Assert.True(Logged("C=0x3(3) CLK0=80 CLK1=40 CLK2=20"))
+                            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Picks a request in the protocol test window and presses its button once the window shows it.
+    ''' </summary>
+    Private Shared Sub Press(choice As RadioButton, button As Button)
+        choice.Checked = True
+        Assert.True(UI.Pump(2000, Function() button.Visible AndAlso button.Enabled))
+        button.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub ProtocolTest_EachRequestGetsItsReply()
+        Opened(Of frmProtocolTest)("PROTOCOL_TEST", Function(f) f.btn_protocol_test,
+                                   Sub(f, p)
+                                       p.text_uid.Text = UID
+                                       p.num_addr1.Value = 62
+                                       p.num_addr2.Value = 50
+                                       p.num_bit.Value = 0
+                                       p.num_bits.Value = 16
+                                       Press(p.rb_ZGUu_get_uid_by_id, p.btn_ZGUu_get_UID_by_id)
+                                       Assert.True(Logged("ZUID: UID[" & UID & "]ID2=0x10(16) ID1=0x1(1) mode=0"))
+                                       Press(p.rb_ZGid, p.btn_ZGid)
+                                       Assert.True(Logged("ZRID: ID2=0x10(16) ID1=0x1(1) Addr=62 Bit=0 Bits=16 Value=0x10(16)"))
+                                       Press(p.rb_ZGuu_get_reg_by_uid, p.btn_ZGuu_get_reg_by_uid)
+                                       Assert.True(Logged("ZRuu: UID[" & UID & "]Addr=62 Bit=0 Bits=16 Value=0x10(16)"))
+                                       Press(p.rb_V1_3_read_2_data_by_uid, p.btn_V1_3_read_2_data_by_uid)
+                                       Assert.True(Logged("A1=0x3E(62) V1=0x10(16)A2=0x32(50) V2=0x1(1)"))
+                                       Press(p.rb_V1_3_get_uid_by_id, p.btn_V1_3_get_uid_by_id)
+                                       Assert.True(Logged("ZUVD: UID[" & UID & "]ID2=0x10(16) ID1=0x1(1)"))
+                                       p.text_many_data.Text = "50,62"
+                                       Press(p.rb_V1_5_ZKR1, p.btn_V1_5_ZKR1)
+                                       Assert.True(Logged("ZKV1: ID1=0x1(1) C=2 V[50]=1 V[62]=16"))
+                                       ' A field written and read back: 4 bits from bit 4 of register 204.
+                                       p.num_addr1.Value = 204
+                                       p.num_bit.Value = 4
+                                       p.num_bits.Value = 4
+                                       p.num_data1.Value = 9
+                                       p.cb_write_and_read.Checked = True
+                                       Press(p.rb_ZSXid, p.btn_ZSXid)
+                                       Assert.True(Logged("Addr=204 Bit=4 Bits=4 Value=0x9(9)"))
+                                       Assert.Equal(&H90, f.Read_Value(204))
+                                       ' V1.2 goes on the node ID and is answered there, "y" with the value.
+                                       LogSendRecv = True
+                                       Try
+                                           p.num_addr1.Value = 300
+                                           Press(p.rb_V1_2_write_10_bit_addr_1_data, p.btn_V1_2_write_10_bit_addr_1_data)
+                                           Assert.True(Logged("RECV: (CAN) A:010 79 01 2C 01 09 00"))
+                                       Finally
+                                           LogSendRecv = False
+                                       End Try
+                                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A protocol window opened from the protocol test window.
+    ''' </summary>
+    Private Shared Sub Version(Of T As Form)(button As Func(Of frmProtocolTest, Button), body As Action(Of frmMain, T))
+        Opened(Of frmProtocolTest)("PROTOCOL_TEST", Function(f) f.btn_protocol_test,
+                                   Sub(f, p)
+                                       button(p).PerformClick()
+                                       Dim w As T = Application.OpenForms.OfType(Of T)().First()
+                                       UI.Pump(200)
+                                       Try
+                                           body(f, w)
+                                       Finally
+                                           w.Close()
+                                       End Try
+                                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub V1_9_ReadsTheRegistersAskedFor_ByIDsAndByUid()
+        Version(Of frmProtocolV1_9)(Function(p) p.btn_V1_9,
+                                    Sub(f, w)
+                                        w.num_id2.Value = 16
+                                        w.num_id1.Value = 1
+                                        w.text_many_data.Text = "50,62"
+                                        w.btn_send.PerformClick()
+                                        Assert.True(Logged("ZZTv: ID2=0x10(16), ID1=0x1(1) Reg[0x32(50)]=0x1(1), Reg[0x3E(62)]=0x10(16),, Len=OK"))
+                                        w.rb_UID.Checked = True
+                                        w.text_uid.Text = UID
+                                        w.rb_R_mode_1.Checked = True
+                                        w.btn_send.PerformClick()
+                                        Assert.True(Logged("ZZTV: UID[" & UID & "], Mode=1 Reg[0x32(50)]=0x1(1), Reg[0x3E(62)]=0x10(16),, Len=OK"))
+                                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub V2_1_WritesAFieldAndReadsItBack()
+        Version(Of frmProtocolV2_1)(Function(p) p.btn_V2_1,
+                                    Sub(f, w)
+                                        w.num_id2.Value = 16
+                                        w.num_id1.Value = 1
+                                        w.chk_data_1.Checked = True
+                                        w.num_addr1.Value = 204
+                                        w.num_bit1.Value = 8
+                                        w.num_bits1.Value = 8
+                                        w.num_data1.Value = 18
+                                        w.chk_x_mode.Checked = True
+                                        w.btn_write.PerformClick()
+                                        Assert.True(Logged("ZbVi: ID2=0x10(16), ID1=0x1(1), Mode=0 Reg[0xCC(204):8:8]=0x12(18),, Len=OK"))
+                                        Assert.Equal(&H1200, f.Read_Value(204))
+                                        w.rb_UID.Checked = True
+                                        w.text_uid.Text = UID
+                                        w.num_bits1.Value = 4
+                                        w.btn_read.PerformClick()
+                                        Assert.True(Logged("ZbVu: UID[" & UID & "], Mode=0 Reg[0xCC(204):8:4]=0x2(2),, Len=OK"))
+                                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub V2_2_WritesARegisterAbove255AndReadsItBack()
+        Version(Of frmProtocolV2_2)(Function(p) p.btn_V2_2,
+                                    Sub(f, w)
+                                        w.num_id1.Value = 1
+                                        w.rb_2.Checked = True
+                                        w.chk_data_1.Checked = True
+                                        w.num_addr1.Value = 300
+                                        w.num_data1.Value = 4321
+                                        w.btn_write.PerformClick()
+                                        UI.Pump(300)
+                                        w.btn_read.PerformClick()
+                                        Assert.True(Logged("ZkV2: , ID1=0x1(1), Mode=0 Reg[0x12C(300)]=0x10E1(4321),, Len=OK"))
+                                    End Sub)
+    End Sub
+End Class
