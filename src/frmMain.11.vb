@@ -40,7 +40,7 @@ Partial Public Class frmMain
         delay_msec(msec)
     End Sub
 
-    Private Sub btn_pot_calibration_Click(sender As Object, e As EventArgs) Handles btn_pot_calibration.Click
+    Private Sub btn_pot_calibration_Click(sender As Object, e As EventArgs) Handles btn_pot_calibration.Click, btn_start_pot_cali_points.Click
         Pot_Cali_Unlock()
         Pot_Cali_Command(&HF08, 10)
     End Sub
@@ -48,11 +48,6 @@ Partial Public Class frmMain
     Private Sub btn_pot_calibration_clear_Click(sender As Object, e As EventArgs) Handles btn_pot_calibration_clear.Click
         Pot_Cali_Unlock()
         Pot_Cali_Command(&HF03, 100)
-    End Sub
-
-    Private Sub btn_start_pot_cali_points_Click(sender As Object, e As EventArgs) Handles btn_start_pot_cali_points.Click
-        Pot_Cali_Unlock()
-        Pot_Cali_Command(&HF08, 10)
     End Sub
 
     Private Sub btn_end_pot_cali_points_Click(sender As Object, e As EventArgs) Handles btn_end_pot_cali_points.Click

@@ -235,7 +235,7 @@ Partial Public Class frmMain
                     ' Write errors are ignored.
                     If g_debug_load_param Then
                         Try
-                            My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "/CAN-UI-Loaded.txt", out, False)
+                            My.Computer.FileSystem.WriteAllText(My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\\CAN-UI-Loaded.txt", out, False)
                         Catch ex As Exception
                         End Try
                     End If

@@ -72,11 +72,22 @@ Module Program
     Private Function Command(b As List(Of Byte), s As Integer) As Integer
         Dim avail As Integer = b.Count - s
         Select Case b(s)
-            Case &H3A ' ":A:A:A", the connect sequence
+            Case &H3A ' ":A:A:A", the connect sequence, or a frame for the LCD: ":", the data, its CRC-32C in 8 hex digits, "*"
                 If avail >= 6 AndAlso b(s + 1) = &H41 AndAlso b(s + 2) = &H3A AndAlso b(s + 3) = &H41 AndAlso b(s + 4) = &H3A AndAlso b(s + 5) = &H41 Then
                     Log("connect")
                     Return 6
                 End If
+                For e As Integer = s + 9 To Math.Min(b.Count - 1, s + 300)
+                    If b(e) <> &H2A Then Continue For
+                    Dim crc As UInteger = &HFFFFFFFFUI
+                    For Each x As Byte In b.GetRange(s + 1, e - s - 9)
+                        crc = crc_32c_byte(crc, x)
+                    Next
+                    If Text.Encoding.ASCII.GetString(b.GetRange(e - 8, 8).ToArray()) = (Not crc).ToString("X8") Then
+                        Log("LCD frame: " & HexOf(b.GetRange(s + 1, e - s - 9)))
+                        Return e - s + 1
+                    End If
+                Next
             Case &H2
                 If avail >= 3 AndAlso b(s + 1) = &H3F AndAlso b(s + 2) = &H3 Then
                     Log("get configuration")

@@ -62,8 +62,10 @@ Public Class Adapter
                        f.cb_SerialPort.Text = a.Port
                        f.btnOpen.PerformClick()
                        Try
-                           Setup_Can_Speed(3)
+                           f.cb_can_speed.SelectedIndex = 3
                            f.rb_protocol_CAN_20A.Checked = True
+                           f.btn_set_can_speed.Visible = True
+                           f.btn_set_can_speed.PerformClick()
                            body(f, a)
                        Finally
                            f.btnClose.PerformClick()

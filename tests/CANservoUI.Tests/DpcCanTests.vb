@@ -40,7 +40,7 @@ Public Class DpcCanTests
                                   f.WriteRead_Params(False)
                               End Try
                               Assert.True(f.btnClose.Enabled)
-                              Setup_Can_Speed(3)
+                              f.btn_set_can_speed.PerformClick()
                               Assert.Equal(16, f.Read_Value(62, xProtocol.xCAN20A, 1, 16))
                           End Sub)
     End Sub
@@ -139,6 +139,7 @@ Public Class DpcCanTests
                               Assert.True(UI.Pump(3000, Function() Not f.timer_57_connecting.Enabled))
                               Assert.Equal(Color.Blue, f.btn_connected.BackColor)
                               Assert.Contains("5/7xxx connected: try 1, 0 ms disconnected", UI.LogText())
+                              Assert.Contains("CRC-8 frame: 09 4B 50 33 43 39 ", a.Log())
                               f.chk_connect_57.Checked = False
                           End Sub)
         UI.Run(Sub()
@@ -150,5 +151,32 @@ Public Class DpcCanTests
                    Assert.Equal(Color.Red, f.btn_connected.BackColor)
                    f.chk_connect_57.Checked = False
                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SendLcdParam_SendsTheGainsAndTheRegistersTicked_SixTimesEach()
+        Adapter.Connected(Sub(f, a)
+                              IniSwitch(f, "TEST", "DPC-20", "Yes")
+                              Try
+                                  f.num_p_gain.Value = 120
+                                  f.num_i_gain.Value = 7
+                                  f.num_d_gain.Value = 0
+                                  f.num_c_gain.Value = 300
+                                  f.num_dpc20_a1.Value = 5
+                                  f.num_dpc20_v1.Value = 1000
+                                  f.chk_dpc20_r1.Checked = False
+                                  f.num_dpc20_a2.Value = 40
+                                  f.num_dpc20_v2.Value = 2
+                                  f.chk_dpc20_r2.Checked = True
+                                  f.btn_send_lcd_param.PerformClick()
+                                  UI.Pump(300)
+                                  ' ":", "P" (two registers) or "p" (one), the address, the value low byte first.
+                                  For Each frame As String In {"50 10 78 00 00 00", "50 12 07 00 00 00", "50 14 00 00 00 00", "50 16 2C 01 00 00", "70 05 E8 03", "50 28 02 00 00 00"}
+                                      Assert.Equal(6, Count(a.Log(), "LCD frame: " & frame & vbLf))
+                                  Next
+                              Finally
+                                  IniSwitch(f, "TEST", "DPC-20", "No")
+                              End Try
+                          End Sub)
     End Sub
 End Class

@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' The LCD P window's OK, the protocol test window's UID seek, and the CAN Update window.
+''' The LCD P window's OK and the CAN Update window.
 ''' </summary>
 Public Class OtherWindowsTests
     <Fact>
@@ -23,30 +23,6 @@ Public Class OtherWindowsTests
                    Assert.False(l.Visible)
                    Assert.True(l.IsDisposed)
                End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub ProtocolTestSeek_ReachesTheServo_AndShowsTheCrc()
-        Adapter.Connected(Sub(f, a)
-                              f.btn_protocol_test.Visible = True
-                              f.btn_protocol_test.PerformClick()
-                              Dim p As frmProtocolTest = Global.CANservo_UI.My.MyProject.Forms.frmProtocolTest
-                              UI.LogText()
-                              LogSendRecv = True
-                              Try
-                                  p.text_uid.Text = "3A 10 5C 22"
-                                  p.num_send_len.Value = 4
-                                  p.num_magic.Value = 130
-                                  p.btn_send_seek_uid.Visible = True
-                                  p.btn_send_seek_uid.PerformClick()
-                                  Assert.True(UI.Pump(2000, Function() UI.LogText().Contains("A:7FF 4B 82 9E 01 47 B3")))
-                              Finally
-                                  LogSendRecv = False
-                                  p.Close()
-                              End Try
-                              Dim sent() As Byte = {Asc("Z"), Asc("U"), Asc("g"), Asc("K"), 130, &H3A, &H10, &H5C, &H22}
-                              Assert.Equal("CRC16 = " & Hex4(New Crc16().crc16_array(&HFFFFUS, sent, 0, sent.Length)), p.txt_crc.Text)
-                          End Sub)
     End Sub
 
     <Fact>

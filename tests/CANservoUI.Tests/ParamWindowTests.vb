@@ -58,4 +58,103 @@ Public Class ParamWindowTests
                                 End Try
                             End Sub)
     End Sub
+
+    ''' <summary>
+    ''' The value the window lists for the register of this name.
+    ''' </summary>
+    Private Shared Function Listed(p As frmParam, name As String) As String
+        Return p.ListParam.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(2).Text = name).SubItems(3).Text
+    End Function
+
+    <Fact>
+    Public Sub ReadListsTheServosValues_AndAValueWrittenInItsDialogReachesTheServo()
+        Adapter.ParamWindow(Sub(f, p, a)
+                                Assert.Equal("1", Listed(p, "SERVO_ID"))
+                                Assert.Equal("16", Listed(p, "NODE_ID"))
+                                f.Write_Command(204, 321)
+                                p.btn_read.PerformClick()
+                                Assert.Equal("321", Listed(p, "USER/1"))
+                                UI.OnDialog(Of frmValue)(Sub(d)
+                                                             d.num_value.Value = 4321
+                                                             d.btn_send.PerformClick()
+                                                             d.Close()
+                                                         End Sub)
+                                p.ListParam.SelectedIndices.Clear()
+                                p.ListParam.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(2).Text = "USER/1").Selected = True
+                                UI.DoubleClick(p.ListParam)
+                                Assert.Equal(4321, f.Read_Value(204))
+                                Assert.True(UI.Pump(2000, Function() Listed(p, "USER/1") = "4321"))
+                            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveResetAndDefaults_AskFirst_ThenActOnTheServo()
+        Adapter.ParamWindow(Sub(f, p, a)
+                                Dim asked As String = Nothing
+                                f.Write_Command(204, 1234)
+                                UI.OnMessageBox(Sub(t) asked = t, "Yes")
+                                p.btn_save.PerformClick()
+                                Assert.Equal("Do you want save parameter ?", asked)
+                                f.Write_Command(204, 99)
+                                UI.OnMessageBox(Sub(t) asked = t, "No")
+                                p.btn_reset.PerformClick()
+                                Assert.Equal(99, f.Read_Value(204))
+                                UI.OnMessageBox(Sub(t) asked = t, "Yes")
+                                p.btn_reset.PerformClick()
+                                Assert.Equal("Do you want reset this servo ?", asked)
+                                Assert.Equal(1234, f.Read_Value(204))
+                                UI.OnMessageBox(Sub(t) asked = t, "Yes")
+                                p.btn_default.PerformClick()
+                                Assert.Equal("Do you want change all values to default value ?", asked)
+                                Assert.Equal(0, f.Read_Value(204))
+                            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveParamToFile_WritesTheListShown()
+        Adapter.ParamWindow(Sub(f, p, a)
+                                Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "list-" & Guid.NewGuid().ToString("N") & ".cpa")
+                                Dim shown As String = Nothing
+                                UI.OnFileDialog(p.dialog_save_param_to_file, file)
+                                UI.OnMessageBox(Sub(t) shown = t)
+                                Assert.True(p.btn_save_param_to_file.Enabled)
+                                p.btn_save_param_to_file.PerformClick()
+                                Assert.Equal("Save OK: " & file, shown)
+                                Dim text As String = IO.File.ReadAllText(file)
+                                Assert.Contains("NODE_ID,16,", text)
+                                Assert.Contains("SERVO_ID,1,", text)
+                            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TestWindow_MovesTurnsSetsZero_AndCycles()
+        Adapter.ParamWindow(Sub(f, p, a)
+                                p.btn_test.PerformClick()
+                                Dim t As frmTest = p.xTestForm
+                                Try
+                                    t.btn_a_Right.PerformClick()
+                                    Assert.Equal(10922, f.Read_Value(30))
+                                    t.rb_turn_mode.Checked = True
+                                    t.num_turn.Value = 3
+                                    t.btn_set_turn.PerformClick()
+                                    Assert.Equal(3, f.Read_Value(36))
+                                    t.btn_t_left.PerformClick()
+                                    Assert.Equal(65536 - 2730, f.Read_Value(30))
+                                    Dim shown As String = Nothing
+                                    UI.OnMessageBox(Sub(m) shown = m)
+                                    t.chk_enable_zero.Checked = True
+                                    t.btn_set_zero.PerformClick()
+                                    Assert.Equal("You need save after Set Zero.", shown)
+                                    Assert.Equal(1, f.Read_Value(174))
+                                    t.rb_servo_mode.Checked = True
+                                    t.num_simple_test_interval_msec.Value = 50
+                                    t.chk_simple_test.Checked = True
+                                    Assert.True(UI.Pump(3000, Function() t.txt_run_counter.Text = "2"))
+                                    t.chk_simple_test.Checked = False
+                                    Assert.Contains(f.Read_Value(30), {8192, 10922, 5462})
+                                Finally
+                                    t.Close()
+                                End Try
+                            End Sub)
+    End Sub
 End Class

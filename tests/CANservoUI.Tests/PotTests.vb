@@ -3,28 +3,20 @@
 ''' serial-adapter stand-in.
 ''' </summary>
 Public Class PotTests
-    Private Shared Sub Switches(f As frmMain, a As Adapter, value As String)
-        WriteRead_Value(True, "DEBUG", "POT_DATA", value, "")
-        WriteRead_Value(True, "DEBUG", "POT_CALI", value, "")
-        f.WriteRead_Params(False)
-        f.cb_SerialPort.Text = a.Port
-        f.Update_Screen()
-    End Sub
-
+    ''' <summary>
+    ''' The main window with the pot panels shown, the stand-in's servo scanned and selected.
+    ''' </summary>
     Private Shared Sub Connected(body As Action(Of frmMain, Adapter), ParamArray servo() As String)
         Adapter.Connected(Sub(f, a)
-                              Switches(f, a, "Yes")
+                              IniSwitch(f, "DEBUG", "POT_DATA", "Yes")
+                              IniSwitch(f, "DEBUG", "POT_CALI", "Yes")
                               Try
-                                  Setup_Can_Speed(3)
-                                  f.rb_protocol_CAN_20A.Checked = True
-                                  g_servo_selected = True
-                                  g_selected_servo_id = 1
-                                  g_selected_node_id = 16
-                                  f.Update_Screen()
+                                  f.btn_Scan.PerformClick()
+                                  f.ListServo.Items(0).Selected = True
                                   body(f, a)
                               Finally
-                                  g_servo_selected = False
-                                  Switches(f, a, "No")
+                                  IniSwitch(f, "DEBUG", "POT_DATA", "No")
+                                  IniSwitch(f, "DEBUG", "POT_CALI", "No")
                               End Try
                           End Sub, servo)
     End Sub

@@ -58,6 +58,33 @@ Public Class ProtocolWindowTests
                             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub BaudRateList_ListsTheRatesTheClockGives_AndTheOnePickedFillsTheBoxes()
+        Opened(Of frmCANFD)("CAN_FD", Function(f) f.btn_can_fd,
+                            Sub(f, c)
+                                c.textbox_CLK.Text = "40"
+                                Dim rows As List(Of String()) = Nothing
+                                UI.OnDialog(Of frmBaudRateList)(Sub(d)
+                                                                    rows = d.ListBaudRate.Items.Cast(Of ListViewItem)().Select(Function(r) r.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(x) x.Text).ToArray()).ToList()
+                                                                    d.ListBaudRate.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(1).Text = "500" AndAlso r.SubItems(2).Text = "87.5 %").Selected = True
+                                                                    d.btn_ok.PerformClick()
+                                                                End Sub)
+                                c.btn_sel_norminal_baudrate.PerformClick()
+                                ' 40 MHz / (pre * (1 + Q1 + Q2)) in kbps, sample point (1 + Q1) / (1 + Q1 + Q2).
+                                For Each r As String() In rows
+                                    Dim pre As Integer = CInt(r(3)), q1 As Integer = CInt(r(4)), q2 As Integer = CInt(r(5))
+                                    Assert.Equal(CInt(40000 / (pre * (1 + q1 + q2))), CInt(r(1)))
+                                    Assert.Contains(CInt(r(1)), {125, 150, 200, 250, 400, 500, 750, 800, 1000})
+                                    Assert.Equal(((1 + q1) / (1 + q1 + q2) * 100).ToString("0.0") & " %", r(2))
+                                Next
+                                Assert.Contains(rows, Function(r) r(1) = "125")
+                                Assert.Contains(rows, Function(r) r(1) = "1000")
+                                Dim picked As String() = rows.First(Function(r) r(1) = "500" AndAlso r(2) = "87.5 %")
+                                Assert.Equal({picked(3), picked(4), picked(5)}, {c.textbox_Npre.Text, c.textbox_NQ1.Text, c.textbox_NQ2.Text})
+                                Assert.True(UI.Pump(2000, Function() c.text_baudrate.Text.StartsWith("N=500, 87.50%")))
+                            End Sub)
+    End Sub
+
     ''' <summary>
     ''' Picks a request in the protocol test window and presses its button once the window shows it.
     ''' </summary>
@@ -98,14 +125,21 @@ Public Class ProtocolWindowTests
                                        Press(p.rb_ZSXid, p.btn_ZSXid)
                                        Assert.True(Logged("Addr=204 Bit=4 Bits=4 Value=0x9(9)"))
                                        Assert.Equal(&H90, f.Read_Value(204))
+                                       ' The UID seek shows the CRC16 of what it sends.
+                                       p.num_send_len.Value = 4
+                                       p.num_magic.Value = 130
+                                       p.text_uid.Text = UID
+                                       p.btn_send_seek_uid.Visible = True
+                                       p.btn_send_seek_uid.PerformClick()
+                                       Assert.Equal("CRC16 = 557B", p.txt_crc.Text)
                                        ' V1.2 goes on the node ID and is answered there, "y" with the value.
-                                       LogSendRecv = True
+                                       UI.PacketLog(True)
                                        Try
                                            p.num_addr1.Value = 300
                                            Press(p.rb_V1_2_write_10_bit_addr_1_data, p.btn_V1_2_write_10_bit_addr_1_data)
                                            Assert.True(Logged("RECV: (CAN) A:010 79 01 2C 01 09 00"))
                                        Finally
-                                           LogSendRecv = False
+                                           UI.PacketLog(False)
                                        End Try
                                    End Sub)
     End Sub

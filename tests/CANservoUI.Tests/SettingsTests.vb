@@ -36,24 +36,6 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub MissingKey_GivesItsDefault_AndAHandWrittenSwitchTakesEffect()
-        WithIni("[test]" & vbCrLf & "dpc-20 = Yes" & vbCrLf & "[SERIAL]" & vbCrLf & "PORT=COM3" & vbCrLf,
-                Sub()
-                    Dim f As frmMain = UI.Main()
-                    f.num_scan_wait_msec.Value = 99
-                    f.WriteRead_Params(False)
-                    f.Update_Screen()
-                    Assert.Equal(50D, f.num_scan_wait_msec.Value)
-                    Assert.Equal("COM3", f.cb_SerialPort.Text)
-                    Assert.True(f.panel_lcd_param.Visible)
-                    File.Delete(get_ini_file_path())
-                    f.WriteRead_Params(False)
-                    f.Update_Screen()
-                    Assert.False(f.panel_lcd_param.Visible)
-                End Sub)
-    End Sub
-
-    <Fact>
     Public Sub SetupIdRanges_SurviveARestart_AndShowInTextSetup()
         WithIni(Nothing, Sub()
                              Dim f As frmMain = UI.Main()

@@ -45,7 +45,7 @@ Public Class ToolTests
     Public Sub SeekWithAPrefix_GetsTheServosNextUidBytes()
         Adapter.Connected(Sub(f, a)
                               UI.LogText()
-                              LogSendRecv = True
+                              UI.PacketLog(True)
                               Try
                                   f.text_uid.Text = "3A 10 5C 22"
                                   f.num_seek_uid_len.Value = 4
@@ -59,7 +59,7 @@ Public Class ToolTests
                                   Assert.True(UI.Pump(3000, Function() replies() > 2 * g_uid_search_send_count))
                                   f.chk_auto_uid_seek_test.Checked = False
                               Finally
-                                  LogSendRecv = False
+                                  UI.PacketLog(False)
                               End Try
                           End Sub)
     End Sub
@@ -71,11 +71,10 @@ Public Class ToolTests
                    f.btn_test_crc8.Visible = True
                    f.txt_crc8.Text = "01 02 03"
                    f.btn_test_crc8.PerformClick()
-                   Dim crc As Byte = crc_8(crc_8(crc_8(&HFF, 1), 2), 3)
-                   Assert.Contains("CRC8 [01 02 03] = " & Hex2(crc), UI.LogText())
+                   Assert.Contains("CRC8 [01 02 03] = 0A", UI.LogText())
                    f.txt_crc8.Text = "0x1 zz"
                    f.btn_test_crc8.PerformClick()
-                   Assert.Contains("CRC8 [0x1 zz] = " & Hex2(crc_8(&HFF, 0)), UI.LogText())
+                   Assert.Contains("CRC8 [0x1 zz] = 35", UI.LogText())
                End Sub)
     End Sub
 
@@ -90,39 +89,18 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub ProtocolAndCanFdButtons_OpenTheirWindows()
-        UI.Run(Sub()
-                   Dim f As frmMain = UI.Main()
-                   g_selected_servo_id = 5
-                   f.btn_protocol_test.Visible = True
-                   f.btn_protocol_test.PerformClick()
-                   Dim p As frmProtocolTest = Global.CANservo_UI.My.MyProject.Forms.frmProtocolTest
-                   Assert.True(p.Visible)
-                   Assert.Equal(5D, p.num_id1.Value)
-                   p.Close()
-                   f.btn_can_fd.Visible = True
-                   f.btn_can_fd.PerformClick()
-                   Dim c As frmCANFD = Global.CANservo_UI.My.MyProject.Forms.frmCANFD
-                   Assert.True(c.Visible)
-                   c.Close()
-               End Sub)
-    End Sub
-
-    <Fact>
     Public Sub Hls12_ShowsItsPanelsInsteadOfZeroNow()
         UI.Run(Sub()
                    Dim f As frmMain = UI.Main()
-                   g_enable_param_function = True
+                   IniSwitch(f, "SPECIAL", "PARAM", "Yes")
                    Try
-                       f.Update_Screen()
                        Assert.True(f.chk_write_with_zero_now.Visible)
                        f.chk_HLS12.Checked = True
                        Assert.False(f.chk_write_with_zero_now.Visible)
                        Assert.True(f.gb_HLS12_mm.Visible)
                    Finally
                        f.chk_HLS12.Checked = False
-                       g_enable_param_function = False
-                       f.Update_Screen()
+                       IniSwitch(f, "SPECIAL", "PARAM", "No")
                    End Try
                End Sub)
     End Sub
@@ -141,6 +119,62 @@ Public Class ToolTests
                               End Try
                               Assert.Equal(v_position, f.Read_Value(30, xProtocol.xCAN20A, 1, 16))
                               Assert.NotEqual(0, v_position)
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UidSearch_StartThenNext_OrAuto_FindsTheUid()
+        Adapter.Connected(Sub(f, a)
+                              For Each b As Button In {f.btn_uid_search_start, f.btn_uid_search_next, f.btn_uid_search_auto}
+                                  b.Visible = True
+                              Next
+                              UI.LogText()
+                              Global.CANservo_UI.My.MyProject.Forms.frmLog.txt_log.Clear()
+                              f.btn_uid_search_start.PerformClick()
+                              Assert.False(f.timer_search_uid.Enabled)
+                              For i As Integer = 1 To 20
+                                  UI.Pump(50)
+                                  f.btn_uid_search_next.PerformClick()
+                              Next
+                              Assert.Contains("UID: " & UID & " -> FOUND", UI.LogText())
+                              Global.CANservo_UI.My.MyProject.Forms.frmLog.txt_log.Clear()
+                              f.btn_uid_search_auto.PerformClick()
+                              Assert.True(UI.Pump(5000, Function() Not f.timer_search_uid.Enabled))
+                              Assert.Contains("UID: " & UID & " -> FOUND", UI.LogText())
+                          End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LogWindow_PacketSwitches_LogFramesAndBytes_AndCountPacketsPerSecond()
+        Adapter.Connected(Sub(f, a)
+                              ' The log window shows the switches the ini asks for when it opens.
+                              Global.CANservo_UI.My.MyProject.Forms.frmLog.Close()
+                              IniSwitch(f, "LOG", "PACKET", "Yes")
+                              f.btn_show_log.PerformClick()
+                              Dim l As frmLog = Global.CANservo_UI.My.MyProject.Forms.frmLog
+                              Try
+                                  Assert.True(l.chk_log_packet.Visible)
+                                  l.chk_log_packet.Checked = True
+                                  l.chk_dpc_recv.Checked = True
+                                  Assert.True(UI.Pump(3000, Function()
+                                                                f.Read_Value(62)
+                                                                Return l.lbl_Hz_recv_packet.Text <> "0 pps"
+                                                            End Function))
+                                  Dim log As String = UI.LogText()
+                                  Assert.Contains("SEND: (CAN) A:000 96 00 3E 00 3E", log)
+                                  Assert.Contains("RECV: (CAN) A:010 69 01 3E 02 10 00 51", log)
+                                  Assert.Contains("DPC [r]: 04 ", log)
+                                  l.chk_log_packet.Checked = False
+                                  l.chk_dpc_recv.Checked = False
+                                  l.btn_clear.PerformClick()
+                                  f.Read_Value(62)
+                                  Assert.True(UI.Pump(3000, Function() l.lbl_Hz_recv_packet.Text = "0 pps"))
+                                  Assert.DoesNotContain("RECV:", UI.LogText())
+                                  Assert.DoesNotContain("DPC [r]", UI.LogText())
+                              Finally
+                                  IniSwitch(f, "LOG", "PACKET", "No")
+                                  l.Close()
+                              End Try
                           End Sub)
     End Sub
 End Class

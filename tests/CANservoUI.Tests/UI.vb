@@ -61,7 +61,12 @@ Public Module UI
                                    Dim d As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) fits Is Nothing OrElse fits(x))
                                    If d IsNot Nothing AndAlso d.Visible Then
                                        timer.Dispose()
-                                       act(d)
+                                       Try
+                                           act(d)
+                                       Catch
+                                           d.Close()
+                                           Throw
+                                       End Try
                                    End If
                                End Sub
         timer.Start()
@@ -116,12 +121,14 @@ Public Module UI
     End Sub
 
     ''' <summary>
-    ''' Closes the next message box once it shows, handing its text to the test.
+    ''' Closes the next message box once it shows, or presses its button with the answer's text,
+    ''' handing its text to the test.
     ''' </summary>
-    Public Sub OnMessageBox(read As Action(Of String))
+    Public Sub OnMessageBox(read As Action(Of String), Optional answer As String = Nothing)
         OnDialog(Of Form)(Sub(d)
                               read(CStr(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d)))
-                              d.Close()
+                              Dim b As Button = d.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = answer)
+                              If b Is Nothing Then d.Close() Else b.PerformClick()
                           End Sub, Function(d) d.GetType().Name = "MessageBoxForm")
     End Sub
 
@@ -134,5 +141,12 @@ Public Module UI
         WriteRead_Value(True, section, key, value, "")
         f.WriteRead_Params(False)
         f.Update_Screen()
+    End Sub
+
+    ''' <summary>
+    ''' The log window's Packet switch, which logs each frame sent and received.
+    ''' </summary>
+    Public Sub PacketLog(value As Boolean)
+        Global.CANservo_UI.My.MyProject.Forms.frmLog.chk_log_packet.Checked = value
     End Sub
 End Module
