@@ -576,7 +576,7 @@ Public Class SimServo
             Dim size As Integer = w + If(msg(2) = Asc("R"), 0, 2)
             Dim n As Integer = msg(5) And &H3F
             If msg.Count = 6 + n * size Then
-                r.AddRange({msg(0), msg(1), CByte(Asc("V")), msg(3), ServoID, CByte((msg(5) And &HC0) Or n)})
+                r.AddRange({msg(0), msg(1), CByte(Asc("V")), msg(3), ServoID, msg(5)})
                 For at As Integer = 6 To msg.Count - 1 Step size
                     Dim a As Integer = If(w = 1, msg(at), U16(msg, at))
                     If size > w Then Write(a, CUShort(U16(msg, at + w)))
@@ -595,7 +595,7 @@ Public Class SimServo
             Dim size As Integer = If(fZb, 3, 2) + If(fZb AndAlso msg(2) <> Asc("R"), 2, 0)
             If msg.Count > at AndAlso msg.Count = at + 1 + (msg(at) And &H3F) * size AndAlso If(byUID, SameUID(msg, 4), ForIDs(msg, 4, 8)) Then
                 r.AddRange(Text.Encoding.ASCII.GetBytes(If(fZb, "ZbV" & ChrW(msg(3)), If(byUID, "ZZTV", "ZZTv"))))
-                r.AddRange(If(byUID, UID, IDs())) : r.Add(CByte((msg(at) And &HC0) Or (msg(at) And &H3F)))
+                r.AddRange(If(byUID, UID, IDs())) : r.Add(msg(at))
                 For p As Integer = at + 1 To msg.Count - 1 Step size
                     Dim b As Byte = If(fZb, msg(p + 2), CByte(0))
                     If size = 5 Then SetField(U16(msg, p), b, U16(msg, p + 3))
