@@ -439,6 +439,9 @@ Public Module modShow1
                 ' and a trip to zero.
                 Case 5
                     ' ========== check + , loop ==========
+                    ' A cycle is done: back at ready from the top.
+                    v_count += 1
+                    n_total_count += 1
                     If (v_count >= v_count_max Or v_times >= v_time_max) Then
 
                         ' ========== check write ==========

@@ -1,6 +1,6 @@
 ' Stand-in for PEAK's PCANBasic.dll (a Windows DLL) and its CAN-FD adapter (a device), neither of
 ' which can be had here: one virtual FD channel, PCAN_USBBUS1, that takes the frames written to it
-' and reports an empty receive queue when it holds nothing. The simulated servo (SimServo) whose
+' and reports an empty receive queue when it holds nothing and the servo streams nothing. The simulated servo (SimServo) whose
 ' settings file the environment variable SERVO names sits on its bus, at the channel's nominal
 ' bit rate.
 Imports System.Text
@@ -62,25 +62,32 @@ Public Class PCANBasic
         If Channel <> PCAN_USBBUS1 OrElse Not f_init Then Return TPCANStatus.PCAN_ERROR_INITIALIZE
         If servo Is Nothing Then Return TPCANStatus.PCAN_ERROR_OK
         Dim ext As Boolean = (MessageBuffer.MSGTYPE And TPCANMessageType.PCAN_MESSAGE_EXTENDED) <> 0
-        Dim lengths() As Integer = {0, 1, 2, 3, 4, 5, 6, 7, 8, 12, 16, 20, 24, 32, 48, 64}
         Dim data() As Byte = MessageBuffer.DATA.Take(lengths(MessageBuffer.DLC)).ToArray()
         SyncLock rx
-            For Each r As SimServo.Frame In servo.Receive(New SimServo.Frame(MessageBuffer.ID, ext, data), kbps)
-                Dim m As New TPCANMsgFD
-                m.ID = r.ID
-                m.MSGTYPE = If(r.Ext, TPCANMessageType.PCAN_MESSAGE_EXTENDED, TPCANMessageType.PCAN_MESSAGE_STANDARD)
-                m.DLC = CByte(Array.FindIndex(lengths, Function(n) n >= r.Data.Length))
-                ReDim m.DATA(63)
-                r.Data.CopyTo(m.DATA, 0)
-                rx.Enqueue(m)
-            Next
+            ToProgram(servo.Receive(New SimServo.Frame(MessageBuffer.ID, ext, data), kbps))
         End SyncLock
         Return TPCANStatus.PCAN_ERROR_OK
     End Function
 
+    Private Shared ReadOnly lengths() As Integer = {0, 1, 2, 3, 4, 5, 6, 7, 8, 12, 16, 20, 24, 32, 48, 64}
+
+    Private Shared Sub ToProgram(frames As List(Of SimServo.Frame))
+        For Each r As SimServo.Frame In frames
+            Dim m As New TPCANMsgFD
+            m.ID = r.ID
+            m.MSGTYPE = If(r.Ext, TPCANMessageType.PCAN_MESSAGE_EXTENDED, TPCANMessageType.PCAN_MESSAGE_STANDARD)
+            m.DLC = CByte(Array.FindIndex(lengths, Function(n) n >= r.Data.Length))
+            ReDim m.DATA(63)
+            r.Data.CopyTo(m.DATA, 0)
+            rx.Enqueue(m)
+        Next
+    End Sub
+
     Public Shared Function ReadFD(Channel As UInt16, ByRef MessageBuffer As TPCANMsgFD, ByRef TimestampBuffer As UInt64) As TPCANStatus
         If Channel <> PCAN_USBBUS1 OrElse Not f_init Then Return TPCANStatus.PCAN_ERROR_INITIALIZE
         SyncLock rx
+            ' The servo's stream, once what it answered has been read.
+            If rx.Count = 0 AndAlso servo IsNot Nothing Then ToProgram(servo.Stream(kbps))
             If rx.Count = 0 Then Return TPCANStatus.PCAN_ERROR_QRCVEMPTY
             MessageBuffer = rx.Dequeue()
         End SyncLock

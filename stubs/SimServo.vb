@@ -1,8 +1,8 @@
 ' Stand-in for a servo on the CAN bus, a device that can't be had here; both adapter stand-ins
 ' (the serial adapter program and the PCANBasic channel) put one of these on their bus. It keeps a
 ' register table (one UShort an address) preset from a small settings file, answers the requests
-' the program sends on its own protocol, speed and node ID, and keeps its flash copy in a file, so
-' that a saved value survives a reset and a restart.
+' the program sends on its own protocol, speed and node ID, sends its stream when that is on, and
+' keeps its flash copy in a file, so that a saved value survives a reset and a restart.
 Imports System.IO
 
 Public Class SimServo
@@ -15,6 +15,13 @@ Public Class SimServo
         End Sub
     End Class
 
+    Public Const REG_POSITION As Integer = 12
+    Public Const REG_TURNS As Integer = 24
+    Public Const REG_TARGET_POSITION As Integer = 30
+    Public Const REG_STREAM_STATE As Integer = 32
+    Public Const REG_TARGET_TURNS As Integer = 36
+    Public Const REG_STREAM_TIME As Integer = 46
+    Public Const REG_STREAM_MODE As Integer = 48
     Public Const REG_SERVO_ID As Integer = 50
     Public Const REG_CAN_SPEED As Integer = 56
     Public Const REG_NODE_ID_H As Integer = 60
@@ -26,6 +33,7 @@ Public Class SimServo
     Public Const REG_UNLOCK As Integer = 114
     Public Const REG_AUTO_CALIB As Integer = 169
     Public Const REG_ECHO As Integer = 198
+    Public Const REG_STREAM_ADDR As Integer = 226
     Public Const REG_WINDOW As Integer = 248
     Public Const LONG_REQUEST_ID As UInteger = 2046
     Public Const LONG_REPLY_ID As UInteger = 2047
@@ -42,6 +50,7 @@ Public Class SimServo
     Private rx_long As New List(Of Byte)
     Private rx_frames As Integer
     Private tx_seq As Integer
+    Private stream_sent As Date = Date.MinValue
 
     ' The pot calibration: the unlock sequence on 114, the points set while it collects them
     ' (position, pot reading), and the automatic calibration, which takes autocal_ms (0: never ends)
@@ -212,16 +221,19 @@ Public Class SimServo
                 End If
             Case REG_AUTO_CALIB
                 If unlocked Then autocal_since = Now
+            Case REG_TARGET_POSITION, REG_TARGET_TURNS
+                ' The servo is at the commanded position at once.
+                Reg(If(addr = REG_TARGET_POSITION, REG_POSITION, REG_TURNS)) = value
         End Select
     End Sub
 
     ''' <summary>
-    ''' The registers as flash keeps them: the commands written last and the echo are no part of
-    ''' them.
+    ''' The registers as flash keeps them: the commands written last, the stream's pause and the
+    ''' echo are no part of them.
     ''' </summary>
     Private Function Saved() As UShort()
         Dim f() As UShort = CType(Reg.Clone(), UShort())
-        f(REG_RESET) = 0 : f(REG_DEFAULTS) = 0 : f(REG_SAVE) = 0 : f(REG_ECHO) = 0
+        f(REG_RESET) = 0 : f(REG_DEFAULTS) = 0 : f(REG_SAVE) = 0 : f(REG_ECHO) = 0 : f(REG_STREAM_STATE) = 0
         Return f
     End Function
 
@@ -335,8 +347,7 @@ Public Class SimServo
                     Write(d(2), CUShort(d(4) Or (CInt(d(5)) << 8)))
                 End If
             Case &H52 ' "R": two registers, answered by "V"
-                Dim v1 As UShort = Read(d(2)), v2 As UShort = Read(d(3))
-                replies.Add(New Frame(NodeID, f.Ext, {&H56, ServoID, d(2), CByte(v1 And &HFF), CByte(v1 >> 8), d(3), CByte(v2 And &HFF), CByte(v2 >> 8)}))
+                replies.Add(TwoRegisters(d(2), d(3)))
             Case &H57 ' "W": two registers
                 If d.Length = 8 Then
                     Write(d(2), CUShort(d(3) Or (CInt(d(4)) << 8)))
@@ -363,6 +374,31 @@ Public Class SimServo
                 End If
         End Select
         Return replies
+    End Function
+
+    ''' <summary>
+    ''' Two registers and their values in a "V" frame on the node ID.
+    ''' </summary>
+    Private Function TwoRegisters(a1 As Byte, a2 As Byte) As Frame
+        Dim v1 As UShort = Read(a1), v2 As UShort = Read(a2)
+        Return New Frame(NodeID, Protocol = 1, {&H56, ServoID, a1, CByte(v1 And &HFF), CByte(v1 >> 8), a2, CByte(v2 And &HFF), CByte(v2 >> 8)})
+    End Function
+
+    ''' <summary>
+    ''' The stream, which the servo sends unasked on CAN 2.0A and 2.0B: while STREAM/MODE (48) is
+    ''' on and 32 is 0 (the scan pauses it with 3 and sets 1 for the return of inactive units),
+    ''' each STREAM/TIME (46) ms a "V" frame for each non-zero pair of stream addresses (226 to
+    ''' 232, two 8-bit addresses a register). Gives the frames due now at the given bit rate.
+    ''' </summary>
+    Public Function Stream(kbps As Integer) As List(Of Frame)
+        Dim frames As New List(Of Frame)
+        If kbps <> SpeedKbps OrElse boot OrElse Protocol > 1 OrElse Reg(REG_STREAM_MODE) = 0 OrElse Reg(REG_STREAM_STATE) <> 0 Then Return frames
+        If (Now - stream_sent).TotalMilliseconds < Reg(REG_STREAM_TIME) Then Return frames
+        stream_sent = Now
+        For r As Integer = REG_STREAM_ADDR To REG_STREAM_ADDR + 6 Step 2
+            If Reg(r) <> 0 Then frames.Add(TwoRegisters(CByte(Reg(r) And &HFF), CByte(Reg(r) >> 8)))
+        Next
+        Return frames
     End Function
 
     ''' <summary>

@@ -14,6 +14,8 @@ Module Program
         servo = New SimServo(args(1))
         port = New FileStream(args(0), FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
         Log("adapter on " & args(0) & ", servo ID " & servo.ServoID & ", node " & servo.NodeID & ", protocol " & servo.Protocol & ", " & servo.SpeedKbps & " kbps")
+        Dim streamer As New Threading.Thread(AddressOf Stream) With {.IsBackground = True}
+        streamer.Start()
         Dim buf As New List(Of Byte)
         Dim chunk(4095) As Byte
         Do
@@ -43,8 +45,26 @@ Module Program
     End Function
 
     Private Sub Send(d() As Byte)
-        port.Write(d, 0, d.Length)
-        port.Flush()
+        SyncLock port
+            port.Write(d, 0, d.Length)
+            port.Flush()
+        End SyncLock
+    End Sub
+
+    Private Function Kbps() As Integer
+        Return If(speed_index <= 8, SimServo.Speeds(speed_index), 0)
+    End Function
+
+    ''' <summary>
+    ''' The servo's stream, which it sends unasked; looked at every 5 ms.
+    ''' </summary>
+    Private Sub Stream()
+        Do
+            Threading.Thread.Sleep(5)
+            SyncLock servo
+                servo.Stream(Kbps()).ForEach(AddressOf ToProgram)
+            End SyncLock
+        Loop
     End Sub
 
     ''' <summary>
@@ -169,17 +189,20 @@ Module Program
     ''' A frame onto the bus; the servo's replies go back to the program as 04 id data sum n 05.
     ''' </summary>
     Private Sub ToBus(f As SimServo.Frame)
-        Dim kbps As Integer = If(speed_index <= 8, SimServo.Speeds(speed_index), 0)
-        For Each r As SimServo.Frame In servo.Receive(f, kbps)
-            Dim id As UInteger = r.ID Or If(r.Ext, &H80000000UI, 0UI)
-            Dim body As New List(Of Byte)(BitConverter.GetBytes(id))
-            body.AddRange(r.Data)
-            Dim msg As New List(Of Byte) From {4}
-            msg.AddRange(body)
-            msg.Add(CByte(body.Sum(Function(x) CInt(x)) And &HFF))
-            msg.Add(CByte(body.Count))
-            msg.Add(5)
-            Send(msg.ToArray())
-        Next
+        SyncLock servo
+            servo.Receive(f, Kbps()).ForEach(AddressOf ToProgram)
+        End SyncLock
+    End Sub
+
+    Private Sub ToProgram(r As SimServo.Frame)
+        Dim id As UInteger = r.ID Or If(r.Ext, &H80000000UI, 0UI)
+        Dim body As New List(Of Byte)(BitConverter.GetBytes(id))
+        body.AddRange(r.Data)
+        Dim msg As New List(Of Byte) From {4}
+        msg.AddRange(body)
+        msg.Add(CByte(body.Sum(Function(x) CInt(x)) And &HFF))
+        msg.Add(CByte(body.Count))
+        msg.Add(5)
+        Send(msg.ToArray())
     End Sub
 End Module

@@ -26,30 +26,34 @@ Public Class ParamWindowTests
                             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Show1 on the servo's stream (12/24, then the echo 198 and the motor temperature 208, every
+    ''' 100 ms), which Show1 resumes when it opens (32 = 0) after the scan has paused it.
+    ''' </summary>
     <Fact>
-    Public Sub Show1_RunsAndFollowsThePositionTheServoReports()
-        WithCustomGetSet(Sub(f, p)
-                             p.btn_show1.PerformClick()
-                             Dim s As frmShow1 = p.xShow1Form
-                             UI.OnDialog(Of frmShow1config)(Sub(d)
-                                                                d.num_ready_deg.Value = 100 : d.num_moving_deg.Value = 90
-                                                                d.num_accel_spd.Value = 10 : d.num_mov_spd.Value = 20
-                                                                d.num_max_speed_value.Value = 1000 : d.num_moving_step_deg.Value = 10
-                                                                d.chk_read_1.Checked = True : d.num_read_1_a.Value = 12 : d.num_read_1_b.Value = 24
-                                                                d.btn_ok.PerformClick()
-                                                            End Sub)
-                             s.btn_config.PerformClick()
-                             CustomSet(p, 12, 8192)  ' half a turn
-                             CustomSet(p, 24, 0)
-                             Assert.True(UI.Pump(3000, Function() s.num_position_now.Value = 180 AndAlso s.btn_start.Enabled))
-                             s.btn_start.PerformClick()
-                             Assert.True(s.f_want_run)
-                             CustomSet(p, 12, 4096)
-                             Assert.True(UI.Pump(3000, Function() s.num_position_now.Value = 90 AndAlso s.chart_1.Series(0).Points.Y.LastOrDefault() = 90))
-                             Assert.True(s.f_want_run)
-                             s.btn_stop.PerformClick()
-                             s.Close()
-                         End Sub)
+    Public Sub Show1_ZeroStartCountsACycleOnTheServosStream_AndStopEndsIt()
+        Adapter.ParamWindow(Sub(f, p, a)
+                                p.btn_show1.PerformClick()
+                                Dim s As frmShow1 = p.xShow1Form
+                                UI.OnDialog(Of frmShow1config)(Sub(d)
+                                                                   d.num_ready_deg.Value = 30 : d.num_moving_deg.Value = 90
+                                                                   d.num_accel_spd.Value = 10 : d.num_mov_spd.Value = 20
+                                                                   d.num_max_speed_value.Value = 1000 : d.num_moving_step_deg.Value = 10
+                                                                   d.num_delay_ready.Value = 0 : d.num_delay_top.Value = 0
+                                                                   d.btn_ok.PerformClick()
+                                                               End Sub)
+                                s.btn_config.PerformClick()
+                                Assert.True(UI.Pump(3000, Function() s.num_echo.Value = 0 AndAlso Math.Round(s.num_motor_temper.Value, 1) = 25))
+                                s.chk_enable_zero.Checked = True
+                                s.btn_zero.PerformClick()
+                                Assert.True(UI.Pump(3000, Function() s.num_echo.Value = 1 AndAlso s.btn_start.Enabled))
+                                Dim cycles As String = s.txt_cycle.Text
+                                s.btn_start.PerformClick()
+                                Assert.True(UI.Pump(10000, Function() s.txt_cycle.Text <> cycles))
+                                s.btn_stop.PerformClick()
+                                Assert.True(UI.Pump(3000, Function() s.num_echo.Value = 1 AndAlso s.lbl_run_status.Text = "STOP!"))
+                                s.Close()
+                            End Sub, "48=1", "46=100", "226=6156", "228=53446")
     End Sub
 
     <Fact>
