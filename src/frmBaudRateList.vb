@@ -74,7 +74,7 @@ Public Class frmBaudRateList
                                 baud_kHz = 10000 Or _
                                 baud_kHz = 11000 Or _
                                 baud_kHz = 12000 Then
-                                .Add_Value(baud_kHz, s_point.ToString("0.0"), i_pre, i_q1, i_q2, (tq1 * 1000 * 1000 * 1000).ToString("0.0"), (1 + i_q1 + i_q2))
+                                .Add_Value(baud_kHz, s_point.ToString("0.0"), i_pre, i_q1, i_q2, (tq * 1000 * 1000 * 1000).ToString("0.0"), (1 + i_q1 + i_q2))
                             End If
                         End If
                     Next i_q2

@@ -765,7 +765,7 @@ Public Module modCANprotocol
                     ' While a trim search runs, a "V" reply from the selected node and servo that
                     ' carries addresses 12 and 24 ends the search.
                     If g_trim_and_zero_searching = True Then
-                        If M.CAN_ID = g_selected_node_id And a_id = g_selected_servo_id Then
+                        If M.getID = g_selected_node_id And a_id = g_selected_servo_id Then
                             If a_addr(0) = 12 And a_addr(1) = 24 Then
                                 Dim ADData As Long = a_data(1)
                                 ' a_data(1) is read as a signed 16-bit number, so 65535 becomes
@@ -1222,7 +1222,7 @@ Public Module modCANprotocol
                     e.id2 = DD(pos) : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
-                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
+                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
                     s_msg = s_msg & "ID2=" & getVstr(e.id2, 0) & " "
                     e.f_id2 = True
                 End If
@@ -1260,7 +1260,7 @@ Public Module modCANprotocol
                     id2 = DD(pos) : pos += 1
                     id2 += DD(pos) * LEN_SEND_MAX : pos += 1
                     id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
-                    id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
+                    id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
                     id1 = DD(pos) : pos += 1
                     index = DD(pos) : pos += 1
                     index += DD(pos) * LEN_SEND_MAX : pos += 1
@@ -1388,7 +1388,7 @@ Public Module modCANprotocol
                     e.id2 = DD(pos) : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
-                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
+                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
                     s_msg = s_msg & "ID2=" & getVstr(e.id2, 0) & " "
                     e.f_id2 = True
 
@@ -1499,7 +1499,7 @@ Public Module modCANprotocol
                     e.id2 = DD(pos) : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
-                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
+                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
                     s_msg = s_msg & "ID2=" & getVstr(e.id2, 0) & " "
                     e.f_id2 = True
 
@@ -1536,7 +1536,7 @@ Public Module modCANprotocol
                     e.id2 = DD(pos) : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
-                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
+                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
                     s_msg = s_msg & "ID2=" & getVstr(e.id2, 0) & " "
                     e.f_id2 = True
 
@@ -1657,7 +1657,7 @@ Public Module modCANprotocol
                     e.id2 = DD(pos) : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
-                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
+                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
                     s_msg = s_msg & "ID2=" & getVstr(e.id2, 0) & " "
 
                     Dim c_addr As Integer
@@ -1690,7 +1690,7 @@ Public Module modCANprotocol
                     e.id2 = DD(pos) : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
-                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
+                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
                     s_msg = s_msg & "ID2=" & getVstr(e.id2, 0) & " "
 
                     Dim clk, prenum, dq1, dq2, nq1, nq2 As Integer
@@ -1776,7 +1776,7 @@ Public Module modCANprotocol
                     e.id2 = DD(pos) : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
-                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
+                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
                     s_msg = s_msg & "ID2=" & getVstr(e.id2, 0) & " "
 
                     Dim v1 As Integer = DD(pos)
@@ -1786,7 +1786,7 @@ Public Module modCANprotocol
                     add_log_msg(e.id2, e.id1, 0, s_msg)
 
                     If g_CANFD_auto_confirm = 4 Then
-                        If (Not v1) Then
+                        If (v1 = 0) Then
                             g_CANFD_auto_confirm = 5
                         End If
                     End If
@@ -1804,7 +1804,7 @@ Public Module modCANprotocol
                     e.id2 = DD(pos) : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX : pos += 1
                     e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
-                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
+                    e.id2 += DD(pos) * LEN_SEND_MAX * LEN_SEND_MAX * LEN_SEND_MAX : pos += 1
                     s_msg = s_msg & "ID2=" & getVstr(e.id2, 0) & " "
 
                     e.id1 = DD(pos) : pos += 1

@@ -86,9 +86,11 @@ Public Class SimServo
 
     ' The CAN-FD settings ("canfd=": clock in MHz, nominal prescaler, Q1 and Q2, data prescaler,
     ' Q1 and Q2, the wait time low and high byte, the enable and return flags) and the clocks it
-    ' offers ("clocks=").
+    ' offers ("clocks="). A confirm clears the return flag, so that the servo keeps the settings,
+    ' unless confirm_fail is 1.
     Private canfd(10) As Byte
     Private clocks() As Byte = {}
+    Private confirm_fail As Boolean
 
     ' Where a long message is answered: 2047 for a request on 2046, node ID + 5 for one on + 4.
     Private reply_long_id As UInteger
@@ -118,6 +120,8 @@ Public Class SimServo
                 autocal_ms = CInt(value)
             ElseIf key = "autocal_fail" Then
                 autocal_fail = (value = "1")
+            ElseIf key = "confirm_fail" Then
+                confirm_fail = (value = "1")
             ElseIf key = "fw_stop_after" Then
                 fw_stop_after = CInt(value)
             ElseIf key = "fixed" Then
@@ -643,11 +647,12 @@ Public Class SimServo
             ' The CAN-FD settings, the servo ID before the node ID: "ZcGL" asks the clocks,
             ' answered "ZrRL"; "ZcGP" asks the settings, "ZcSP" sets them and "ZcSE" the enable
             ' flag, answered "ZrRP" with the settings; "ZcCP" confirms them, answered "ZrRC" with
-            ' the return flag.
+            ' the return flag, 0 once they are kept.
             Dim ids() As Byte = {ServoID}.Concat(BitConverter.GetBytes(NodeID)).ToArray()
             Dim cmd As String = Text.Encoding.ASCII.GetString(msg.ToArray(), 0, 4)
             If cmd = "ZcSP" AndAlso msg.Count = 20 Then msg.CopyTo(9, canfd, 0, 11)
             If cmd = "ZcSE" AndAlso msg.Count = 10 Then canfd(9) = msg(9)
+            If cmd = "ZcCP" AndAlso Not confirm_fail Then canfd(10) = 0
             If cmd = "ZcGL" Then
                 r.AddRange(Text.Encoding.ASCII.GetBytes("ZrRL")) : r.AddRange(ids) : r.Add(CByte(clocks.Length)) : r.AddRange(clocks)
             ElseIf cmd = "ZcGP" OrElse cmd = "ZcSP" OrElse cmd = "ZcSE" Then

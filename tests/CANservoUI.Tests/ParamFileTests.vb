@@ -110,8 +110,10 @@ Public Class ParamFileTests
                  End Sub)
     End Sub
 
-    <Fact>
-    Public Sub TrimAndZero_FindsThePosition_AndPlus4WritesItPlus4()
+    <Theory>
+    <InlineData("106=0")>
+    <InlineData("106=1")>
+    Public Sub TrimAndZero_FindsThePosition_AndPlus4WritesItPlus4(protocol As String)
         Selected(Sub(f, a)
                      f.Write_Command(12, 5000)
                      f.chk_trim_and_zero.Checked = True
@@ -124,6 +126,6 @@ Public Class ParamFileTests
                      Finally
                          f.chk_trim_and_zero.Checked = False
                      End Try
-                 End Sub)
+                 End Sub, protocol)
     End Sub
 End Class

@@ -9,7 +9,7 @@ Public Class ProtocolWindowTests
     ''' The main window with the servo scanned and selected, and the window the switch shows opened
     ''' by its button.
     ''' </summary>
-    Private Shared Sub Opened(Of T As Form)(key As String, button As Func(Of frmMain, Button), body As Action(Of frmMain, T))
+    Private Shared Sub Opened(Of T As Form)(key As String, button As Func(Of frmMain, Button), body As Action(Of frmMain, T), ParamArray servo() As String)
         Adapter.Connected(Sub(f, a)
                               IniSwitch(f, "DEBUG", key, "Yes")
                               Try
@@ -26,21 +26,25 @@ Public Class ProtocolWindowTests
                               Finally
                                   IniSwitch(f, "DEBUG", key, "No")
                               End Try
-                          End Sub)
+                          End Sub, servo)
     End Sub
 
     Private Shared Function Logged(text As String) As Boolean
         Return UI.Pump(3000, Function() UI.LogText().Contains(text))
     End Function
 
+    ''' <summary>
+    ''' On a servo whose node ID takes all four bytes (16777300 on CAN 2.0B).
+    ''' </summary>
     <Fact>
     Public Sub CanFd_GetShowsTheServosSettings_AndSetThenGetTheNewOnes()
         Opened(Of frmCANFD)("CAN_FD", Function(f) f.btn_can_fd,
                             Sub(f, c)
                                 c.num_id1.Value = 1
-                                c.num_id2.Value = 16
+                                c.num_id2.Value = 16777300
                                 c.btn_get_custom_can_param.PerformClick()
                                 Assert.True(UI.Pump(3000, Function() c.textbox_CLK.Text = "80"))
+                                Assert.True(Logged("ZrRP: ID1=0x1(1) ID2=0x1000054(16777300) "))
                                 Assert.Equal({"2", "31", "8", "1", "15", "4", "1000"}, {c.textbox_Npre.Text, c.textbox_NQ1.Text, c.textbox_NQ2.Text, c.textbox_Dpre.Text, c.textbox_DQ1.Text, c.textbox_DQ2.Text, c.textbox_waittime.Text})
                                 c.textbox_NQ1.Text = "63"
                                 c.textbox_NQ2.Text = "16"
@@ -55,7 +59,30 @@ Public Class ProtocolWindowTests
                                 Assert.False(c.chk_fEnable.Checked)
                                 c.btn_get_clock_list.PerformClick()
                                 Assert.True(Logged("C=0x3(3) CLK0=80 CLK1=40 CLK2=20"))
-                            End Sub)
+                            End Sub, "106=1", "60=256", "62=84")
+    End Sub
+
+    ''' <summary>
+    ''' Auto Confirm sets the settings, resets the servo and confirms them in FD+BRS; it ends on the
+    ''' button that the servo's confirm reply calls for (fReturn 0: OK).
+    ''' </summary>
+    <Theory>
+    <InlineData("confirm_fail=0", True)>
+    <InlineData("confirm_fail=1", False)>
+    Public Sub CanFd_AutoConfirm_EndsOnTheButtonOfTheServosConfirm(servo As String, confirmed As Boolean)
+        Opened(Of frmCANFD)("CAN_FD", Function(f) f.btn_can_fd,
+                            Sub(f, c)
+                                c.num_id1.Value = 1
+                                c.num_id2.Value = 16
+                                c.btn_get_custom_can_param.PerformClick()
+                                Assert.True(UI.Pump(3000, Function() c.textbox_CLK.Text = "80"))
+                                c.chk_fEnable.Checked = True
+                                c.chk_fReturn.Checked = True
+                                c.chk_CANFD_auto_confirm.Checked = True
+                                c.btn_set_custom_can_param.PerformClick()
+                                Assert.True(UI.Pump(12000, Function() c.btn_CANFD_AutoConfirm_Ok.Visible OrElse c.btn_CANFD_AutoConfirm_Fail.Visible))
+                                Assert.Equal(confirmed, c.btn_CANFD_AutoConfirm_Ok.Visible)
+                            End Sub, servo)
     End Sub
 
     <Fact>
@@ -70,12 +97,14 @@ Public Class ProtocolWindowTests
                                                                     d.btn_ok.PerformClick()
                                                                 End Sub)
                                 c.btn_sel_norminal_baudrate.PerformClick()
-                                ' 40 MHz / (pre * (1 + Q1 + Q2)) in kbps, sample point (1 + Q1) / (1 + Q1 + Q2).
+                                ' 40 MHz / (pre * (1 + Q1 + Q2)) in kbps, sample point (1 + Q1) / (1 + Q1 + Q2),
+                                ' tq = pre / 40 MHz.
                                 For Each r As String() In rows
                                     Dim pre As Integer = CInt(r(3)), q1 As Integer = CInt(r(4)), q2 As Integer = CInt(r(5))
                                     Assert.Equal(CInt(40000 / (pre * (1 + q1 + q2))), CInt(r(1)))
                                     Assert.Contains(CInt(r(1)), {125, 150, 200, 250, 400, 500, 750, 800, 1000})
                                     Assert.Equal(((1 + q1) / (1 + q1 + q2) * 100).ToString("0.0") & " %", r(2))
+                                    Assert.Equal((pre * 25).ToString("0.0"), r(6))
                                 Next
                                 Assert.Contains(rows, Function(r) r(1) = "125")
                                 Assert.Contains(rows, Function(r) r(1) = "1000")
