@@ -1,8 +1,8 @@
 ' Stand-in for PEAK's PCANBasic.dll (a Windows DLL) and its CAN-FD adapter (a device), neither of
 ' which can be had here: one virtual FD channel, PCAN_USBBUS1, that takes the frames written to it
-' and reports an empty receive queue when it holds nothing and the servo streams nothing. The simulated servo (SimServo) whose
-' settings file the environment variable SERVO names sits on its bus, at the channel's nominal
-' bit rate.
+' and reports an empty receive queue when it holds nothing and the servo streams nothing. The
+' simulated servo (SimServo) whose settings file the environment variable SERVO names sits on its
+' bus, at the channel's nominal bit rate.
 Imports System.Text
 
 Public Enum TPCANStatus As UInt32
