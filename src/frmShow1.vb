@@ -232,9 +232,10 @@ Public Class frmShow1
         ' This sets the running bit and keeps the other echo bits as they were last read.
         Call frmMain.Write_Command(&HC6, v_echo Or &H2, protocol, servo_id, node_id)  ' set running
 
-        ' This restarts the automatic sequence and the echo watchdog from now.
+        ' This restarts the automatic sequence, the run time and the echo watchdog from now.
         vShow1config.v_step = 0
         vShow1config.r_status_string = "?"
+        TimeLast = Now
         T_echo = Now
         f_valid_echo = True
         f_want_run = True
@@ -544,11 +545,11 @@ Public Class frmShow1
         If (vShow1config.fReverse) Then pos_deg = -pos_deg  ' reverse when came from config
         ' Degrees are turned into counts at 16384 per turn, and the Double-to-Long assignment
         ' rounds. For example, 540 degrees gives 24576 counts, which is split into low 8192 and
-        ' high 1.
+        ' high 1, and -100 counts into low 16284 and high -1.
         Dim v As Long = pos_deg * 16384 / 360
 
-        Dim v_low As Long = v Mod &H4000
-        Dim v_high As Long = (v \ &H4000)
+        Dim v_low As Long = v And &H3FFF
+        Dim v_high As Long = (v - v_low) \ &H4000
 
         ' A negative high word is sent as its 16-bit two's complement, so -1 goes out as 65535.
         ' This is the same form that Process1 decodes from register 24.

@@ -28,14 +28,19 @@ Public Class ParamWindowTests
 
     ''' <summary>
     ''' Show1 on the servo's stream (12/24, then the echo 198 and the motor temperature 208, every
-    ''' 100 ms), which Show1 resumes when it opens (32 = 0) after the scan has paused it.
+    ''' 100 ms), which Show1 resumes when it opens (32 = 0) after the scan has paused it. With
+    ''' Reverse, the positions go out negated and read back as they were sent. The run time counts
+    ''' from Start.
     ''' </summary>
-    <Fact>
-    Public Sub Show1_ZeroStartCountsACycleOnTheServosStream_AndStopEndsIt()
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Show1_ZeroStartCountsACycleOnTheServosStream_AndStopEndsIt(reverse As Boolean)
         Adapter.ParamWindow(Sub(f, p, a)
                                 p.btn_show1.PerformClick()
                                 Dim s As frmShow1 = p.xShow1Form
                                 UI.OnDialog(Of frmShow1config)(Sub(d)
+                                                                   d.chk_reverse.Checked = reverse
                                                                    d.num_ready_deg.Value = 30 : d.num_moving_deg.Value = 90
                                                                    d.num_accel_spd.Value = 10 : d.num_mov_spd.Value = 20
                                                                    d.num_max_speed_value.Value = 1000 : d.num_moving_step_deg.Value = 10
@@ -48,10 +53,15 @@ Public Class ParamWindowTests
                                 s.btn_zero.PerformClick()
                                 Assert.True(UI.Pump(3000, Function() s.num_echo.Value = 1 AndAlso s.btn_start.Enabled))
                                 Dim cycles As String = s.txt_cycle.Text
+                                Dim times As Double = s.vShow1config.v_times, started As Date = Now
                                 s.btn_start.PerformClick()
                                 Assert.True(UI.Pump(10000, Function() s.txt_cycle.Text <> cycles))
+                                Assert.InRange(s.vShow1config.v_times - times, 0, (Now - started).TotalSeconds)
                                 s.btn_stop.PerformClick()
                                 Assert.True(UI.Pump(3000, Function() s.num_echo.Value = 1 AndAlso s.lbl_run_status.Text = "STOP!"))
+                                s.btn_top.PerformClick()
+                                UI.Pump(500)
+                                Assert.Equal(120D, Math.Round(s.num_position_now.Value, 1))
                                 s.Close()
                             End Sub, "48=1", "46=100", "226=6156", "228=53446")
     End Sub
