@@ -308,6 +308,7 @@ Public Class frmCANFD
             frm_baud.Make(clk_mhz, 125, 1000)
             frm_baud.ShowDialog()
         End If
+        frm_baud.Dispose()
     End Sub
 
     Private Sub btn_sel_data_baudrate_Click(sender As System.Object, e As System.EventArgs) Handles btn_sel_data_baudrate.Click
@@ -328,6 +329,7 @@ Public Class frmCANFD
             frm_baud.Make(clk_mhz, 1000, 12000)
             frm_baud.ShowDialog()
         End If
+        frm_baud.Dispose()
     End Sub
     Sub Update_Screen()
         Dim fd As Boolean

@@ -746,6 +746,7 @@ Public Class frmParam
                     .target_index = index
                     .Setup(v_param)
                     .ShowDialog()
+                    .Dispose()
 
                 End With
                 ' The full reload is deferred to timer_load_first, so it runs after this handler
@@ -765,6 +766,7 @@ Public Class frmParam
             .target_index = index
             .Setup(v_param)
             .ShowDialog()
+            .Dispose()
 
         End With
         If v_ParamList.f_need_refresh_list Then

@@ -218,6 +218,7 @@ Public Class frmShow1
             ' save config for the port parameter
             Call SaveRestore_Show1Config(True, num_servo_id.Value, num_node_id.Value, vShow1config)
         End If
+        x.Dispose()
     End Sub
 
     Private Sub btn_start_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_start.Click
