@@ -68,9 +68,9 @@ Partial Public Class frmMain
             Dim var_CAN_speed As Integer
             var_CAN_speed = cb_can_speed.SelectedIndex
             Call WriteRead_Value(fWrite, "CAN", "SPEED", var_CAN_speed, 0)
-            ' On load, an index from the file that is outside the combo's item range throws
-            ' ArgumentOutOfRangeException, which the Catch swallows, skipping all later settings.
-            cb_can_speed.SelectedIndex = var_CAN_speed
+            ' On load, an index from the file that is outside the combo's item range is ignored,
+            ' so the combo keeps its current selection and later settings still load.
+            If var_CAN_speed >= -1 AndAlso var_CAN_speed < cb_can_speed.Items.Count Then cb_can_speed.SelectedIndex = var_CAN_speed
 
             Dim var_default_protocol As Integer
 
@@ -86,14 +86,14 @@ Partial Public Class frmMain
             Dim var_default_speed As Integer
             var_default_speed = cb_default_speed.SelectedIndex
             Call WriteRead_Value(fWrite, "CAN", "DEFAULT_SPEED", var_default_speed, 0)
-            cb_default_speed.SelectedIndex = var_default_speed
+            If var_default_speed >= -1 AndAlso var_default_speed < cb_default_speed.Items.Count Then cb_default_speed.SelectedIndex = var_default_speed
 
 
             Call WriteRead_Value(fWrite, "WRITE", "LOCK_LEVEL_2", chk_lock_level_2.Checked, True)
             Call WriteRead_Value(fWrite, "WRITE", "VERIFY_FACTORY", chk_verify_factory.Checked, True)
             Dim f_enable_zero_now As Boolean
 
-            f_enable_zero_now = False
+            f_enable_zero_now = chk_write_with_zero_now.Enabled
             If fWrite = False Then
                 Call WriteRead_Value(fWrite, "WRITE", "ENABLE_ZERO_NOW", f_enable_zero_now, False)
             End If
@@ -118,15 +118,15 @@ Partial Public Class frmMain
             var_read_max_wait_msec = num_read_max_wait_msec.Value
             Call WriteRead_UInt64(fWrite, "TIME", "READ_MAX_WAIT(msec)", var_read_max_wait_msec, 10)
             ' NumericUpDown rejects a value outside its Minimum and Maximum with an exception, so
-            ' a stored wait outside the control's range stops the load here.
-            num_read_max_wait_msec.Value = var_read_max_wait_msec
+            ' a stored wait is limited to the control's range.
+            num_read_max_wait_msec.Value = Math.Min(Math.Max(CDec(var_read_max_wait_msec), num_read_max_wait_msec.Minimum), num_read_max_wait_msec.Maximum)
 
             fSaved = True
             Dim var_scan_wait_msec As UInt64
 
             var_scan_wait_msec = num_scan_wait_msec.Value
             Call WriteRead_UInt64(fWrite, "TIME", "SCAN_WAIT(msec)", var_scan_wait_msec, 50)
-            num_scan_wait_msec.Value = var_scan_wait_msec
+            num_scan_wait_msec.Value = Math.Min(Math.Max(CDec(var_scan_wait_msec), num_scan_wait_msec.Minimum), num_scan_wait_msec.Maximum)
 
             If fWrite = False Then Call WriteRead_Value(fWrite, "VISIBLE", "SAVE_FACTORY", f_save_factory_visible, False)
 
