@@ -167,6 +167,7 @@ Partial Public Class frmMain
                     Dim dpc_can_info As String = modCANsearch.Detect_DPC_CAN(dpc_can, XSerialPort, dpc_can_version, 0)
                     If dpc_can_info = "" Then
                         text_log.Text = cb_SerialPort.Text + ": Not DPC-CAN"
+                        XSerialPort.Close()
                         btnOpen.Enabled = True
                         Thread.Sleep(500)  'depend on reset time. PortChange event
                     Else
@@ -758,7 +759,11 @@ Partial Public Class frmMain
             Dim v As Integer
             Dim v_chk As String
             s2 = Mid(s, 3)
-            v = Convert.ToInt32(s2, 16)
+            Try
+                v = Convert.ToInt32(s2, 16)
+            Catch ex As Exception
+                b_chk = False
+            End Try
             v_chk = Hex(v)
             ' Hex input must have exactly four digits after "0x". Leading zeros are allowed only
             ' as padding: "0x00FF" gives v = 255, Hex(v) = "FF", zero = 2, so it returns 255.
@@ -790,7 +795,10 @@ Partial Public Class frmMain
             ' Decimal input must match v.ToString() exactly. "-5" passes, but "007", "+5", "5.0"
             ' and an empty string fail. An empty string fails because Val("") gives 0 and "0"
             ' differs from "".
-            v = Val(s)
+            Try
+                v = Val(s)
+            Catch ex As OverflowException
+            End Try
             Dim v_chk As String
             v_chk = v.ToString
             If v_chk = s Then

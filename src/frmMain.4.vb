@@ -21,9 +21,12 @@ Partial Public Class frmMain
         If fHexType Then
             Dim fok = True
             Dim s2 = Mid(s, 3)
-            ' Invalid hex digits throw here instead of setting getAddrError. The caller's Try
-            ' turns that into a failed load.
-            Dim value = Convert.ToInt32(s2, 16)
+            Dim value As Integer
+            Try
+                value = Convert.ToInt32(s2, 16)
+            Catch ex As Exception
+                fok = False
+            End Try
             Dim s3 = Hex(value)
 
             ' Only exactly two hex digits are accepted, so hex addresses run from 0x00 to 0xFF.
@@ -48,7 +51,11 @@ Partial Public Class frmMain
             End If
         Else
             ' Decimal input must round-trip exactly, so "007", "+5", "5.0" and "abc" are rejected.
-            Dim value = CInt(Val(s))
+            Dim value As Integer
+            Try
+                value = CInt(Val(s))
+            Catch ex As OverflowException
+            End Try
             Dim s3 = value.ToString
             If s3 = s Then
                 Return value
