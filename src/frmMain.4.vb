@@ -576,7 +576,7 @@ Partial Public Class frmMain
 
                         ' For zero-now the write is repeated, with a 500 ms wait, until address
                         ' 174 reads back non-negative. That reading becomes the expected value in
-                        ' both verifies. The loop has no other exit.
+                        ' both verifies. Cancelling the retry prompt is the only other exit.
                         Do ' while(true)
                             add_log(txt_log, "  Write: " & modFunc.getVstr(k, 0) & " " & modFunc.getVstr(value, 0))
                             Write_Command(k, value)
@@ -588,6 +588,7 @@ Partial Public Class frmMain
                                     ZeroValue = Zero
                                     Exit Do
                                 Else
+                                    If MsgBox("Set Zero: no response. Retry?", MsgBoxStyle.RetryCancel) = MsgBoxResult.Cancel Then Exit Do
                                     add_log(txt_log, " -> Retry: Write Zero")
                                 End If
                             Else
@@ -671,6 +672,7 @@ Partial Public Class frmMain
                 add_log(txt_log, "Echo Check Timeout")
                 btn_run.Visible = False
                 btn_ng.Visible = True
+                btn_Write_Param.Enabled = True
                 Return
             End If
 

@@ -71,9 +71,10 @@ Public Class ParamFileTests
     End Sub
 
     <Theory>
-    <InlineData("", "OK")>
-    <InlineData("fixed=206", "NG")>
-    Public Sub WriteParam_WritesSavesResetsAndVerifies(servo As String, lamp As String)
+    <InlineData("", "OK", "Echo Check OK")>
+    <InlineData("fixed=206", "NG", "Echo Check OK")>
+    <InlineData("56=4" & vbLf & "fixed=56", "NG", "Echo Check Timeout")>
+    Public Sub WriteParam_WritesSavesResetsAndVerifies(servo As String, lamp As String, echo As String)
         Selected(Sub(f, a)
                      Assert.Contains("--> OK", Load(f, TempFile(GOOD)))
                      f.chk_Enable_Write_Factory.Checked = True
@@ -81,10 +82,11 @@ Public Class ParamFileTests
                      f.rb_default_can_20a.Checked = True
                      Assert.True(f.btn_Write_Param.Enabled)
                      f.btn_Write_Param.PerformClick()
-                     Assert.Contains("Echo Check OK", f.txt_log.Text)
+                     Assert.Contains(echo, f.txt_log.Text)
                      Assert.Equal(lamp = "OK", f.btn_ok.Visible)
                      Assert.Equal(lamp = "NG", f.btn_ng.Visible)
-                     Assert.Equal(1234, f.Read_Value(204))
+                     Assert.True(f.btn_Write_Param.Enabled)
+                     If echo = "Echo Check OK" Then Assert.Equal(1234, f.Read_Value(204))
                  End Sub, servo)
     End Sub
 
