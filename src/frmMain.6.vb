@@ -41,6 +41,7 @@ Partial Public Class frmMain
             peer.Setup(g_multi_packet.list_of_uid.j(id).uuid, servo_id, node_id)
             peer.ShowDialog()
         End If
+        peer.Dispose()
         peer = Nothing
     End Sub
 
