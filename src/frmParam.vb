@@ -552,12 +552,13 @@ Public Class frmParam
                 ' Any unmatched code still produces a product name, and the raw code is always
                 ' appended in parentheses.
                 If sProduct = "" Then sProduct = "P-" & v_code_1.ToString()
+                Dim sProductName As String = sProduct
                 sProduct &= " (" & v_code_1.ToString() & ")"
 
                 sProductNo_0 = sProduct
                 sProductNo = sProduct
 
-                Select Case sProductNo
+                Select Case sProductName
                     Case "MDB700 (X)"
                         sProductNo = "MDB961 (X)"
                         max_power = 4000
@@ -830,8 +831,8 @@ Public Class frmParam
         H0 = Me.Height
         W0 = Me.Width
 
-        ListW0 = ListParam.Height
-        ListH0 = ListParam.Width
+        ListW0 = ListParam.Width
+        ListH0 = ListParam.Height
 
         f_enable_resize = True
     End Sub
