@@ -948,13 +948,13 @@ Public Class frmProtocolTest
     ''' </summary>
     Private Sub rb_v1_5_ZKWX1_CheckedChanged(sender As Object, e As EventArgs) Handles rb_v1_5_ZKWX1.CheckedChanged
         ' WX1: check addr, value
-        Check_Many_Data_Box()
         Update_Screen()
+        Check_Many_Data_Box()
     End Sub
 
     Private Sub rb_v1_5_ZKWX2_CheckedChanged(sender As Object, e As EventArgs) Handles rb_v1_5_ZKWX2.CheckedChanged
-        Check_Many_Data_Box()
         Update_Screen()
+        Check_Many_Data_Box()
         ' WX2: check addr, value
     End Sub
 
