@@ -40,10 +40,15 @@ Public Class frmUUID
             tx.CAN_LEN = b.Length
             tx.fLong = True
             tx.SetID(2046UL)
-            Send_CAN_Message(tx)
+            Try
+                Send_CAN_Message(tx)
+            Catch sendEx As Exception
+                MsgBox("Send failed: " & sendEx.Message)
+                Return
+            End Try
         Catch ex As Exception
-            ' Any exception, including a send failure, ends up here.
-            MsgBox("Check ID Value")
+            ' Exceptions raised while building the message end up here.
+            MsgBox("Check ID Value" & vbCrLf & ex.Message)
         End Try
     End Sub
 End Class
