@@ -115,6 +115,7 @@ Public Class frmUpdate1
         Catch ex As Exception
         End Try
         s_connected_com_port = ""
+        f_connected = False
     End Sub
 
     Private Sub btn_test_Click(sender As System.Object, e As System.EventArgs) Handles btn_test.Click

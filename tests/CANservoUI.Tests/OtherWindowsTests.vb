@@ -52,11 +52,16 @@ Public Class OtherWindowsTests
                            server.WaitForExit()
                            u.btn_test.PerformClick()
                            Assert.Contains("(nothing)", u.rtext_log.Text)
-                           UI.OnMessageBox(Sub(t) shown = t)
                            Assert.True(UI.Pump(3000, Function() u.btn_close.Enabled))
+                           ' Close is no unplugged adapter, so no message box follows it.
+                           shown = Nothing
+                           UI.OnDialog(Of Form)(Sub(d)
+                                                    shown = "a message box"
+                                                    d.Close()
+                                                End Sub, Function(d) d.GetType().Name = "MessageBoxForm" AndAlso Not u.IsDisposed)
                            u.btn_close.PerformClick()
                            Assert.True(UI.Pump(3000, Function() u.btn_open.Enabled))
-                           Assert.Equal("DPC-CAN disconnected", shown)
+                           Assert.Null(shown)
                            Assert.False(u.serialport_1.IsOpen)
                            u.Close()
                        End Sub)
