@@ -111,15 +111,15 @@ Public Class frmParam
 
             Dim mFlag_Use_Array_String_Defs As Boolean = False
             ' Labels from s_array are used only when their count equals c_array and c_array equals
-            ' v_max - v_min + 1. The raw value is the index, and an index outside s_array shows
-            ' "ERROR".
+            ' v_max - v_min + 1. The value less v_min is the index, and an index outside s_array
+            ' shows "ERROR".
             If Def.c_array = Def.v_max - Def.v_min + 1 And Not Def.s_array Is Nothing Then
                 If Def.s_array.Count = Def.c_array Then mFlag_Use_Array_String_Defs = True
             End If
 
             If mFlag_Use_Array_String_Defs = True Then
                 Try
-                    s_value = Def.s_array(CInt(v_value))
+                    s_value = Def.s_array(CInt(v_value - Def.v_min))
                 Catch ex As Exception
                     s_value = "ERROR"
                 End Try

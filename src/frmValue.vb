@@ -38,9 +38,9 @@ Public Class frmValue
             Next
 
             Try       'select value to match setting
-                ' v_value is used directly as the item index; an index outside the list throws and
+                ' v_value minus v_min is used as the item index; an index outside the list throws and
                 ' shows ERROR.
-                cb_value.Text = cb_value.Items(CInt(def.v_value))
+                cb_value.Text = cb_value.Items(CInt(def.v_value - def.v_min))
             Catch ex As Exception
                 cb_value.Text = "ERROR"
             End Try
@@ -82,7 +82,7 @@ Public Class frmValue
         Dim value As Long = -1
 
         If fENUM Then       'read from combo box
-            value = cb_value.SelectedIndex
+            value = cb_value.SelectedIndex + data_def.v_min
 
         Else                    'read from box
             value = num_value.Value
@@ -170,7 +170,11 @@ Public Class frmValue
     Private Sub btn_default_Click(sender As Object, e As EventArgs) Handles btn_default.Click
         If txt_default.Enabled = True Then
             Try
-                num_value.Value = Val(txt_default.Text)
+                If fENUM Then
+                    cb_value.SelectedIndex = CInt(Val(txt_default.Text) - data_def.v_min)
+                Else
+                    num_value.Value = Val(txt_default.Text)
+                End If
             Catch ex As Exception
             End Try
 
