@@ -195,15 +195,14 @@ Module modCANlib
         If ((n_data = 1) And (addr1 >= &H100)) Then fNewway = True
         If ((n_data = 2) And ((addr1 >= &H100) Or (addr2 >= &H100))) Then fNewway = True
 
-        ' Positions 0 and 1 both send the same frame, with B taken from position 1. When both are
-        ' set, that frame is sent twice. Each further position that is set resends the v2_2 frame
-        ' on the fNewway path.
+        ' Position 0 sends the standard-ID frame and position 1 the extended-ID frame. Each further
+        ' position that is set resends the v2_2 frame on the fNewway path.
         If (get_bit(mask_protocol, 0)) Then
             If (fNewway) Then
                 send_write_v2_2(n_data, addr1, data1, addr2, data2, servo_id)
             Else
                 send_write_v(n_data, addr1, data1, addr2, data2, servo_id, node_id, _
-                             get_bit(mask_protocol, 1), fXcommand)
+                             False, fXcommand)
             End If
         End If
         If (get_bit(mask_protocol, 1)) Then
