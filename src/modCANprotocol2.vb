@@ -285,6 +285,7 @@ Module modCANprotocol2
 
             WriteCANpacket(multiMsg)
             If LogLevel > 0 Then s_ &= ": " & ArrayToHexString(multiMsg.CAN_DATA, 0, multiMsg.CAN_LEN)
+            add_sys_log(s_)
 
             c_len -= c_SRC
             q_l += 1
