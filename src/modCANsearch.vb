@@ -774,7 +774,7 @@ Public Module modCANsearch
             param.a_recv_id_list_making.CopyTo(wa)
             param.a_recv_id_list_display = wa
             param.found = param.a_recv_id_list_display.n > 0
-            param.level = 100
+            Interlocked.CompareExchange(param.level, 100, 11)
         End If
 
         Dim f_serial_ok As Boolean = True
@@ -790,7 +790,7 @@ Public Module modCANsearch
         End Try
         If Not f_open Then
             param.s_status = "Error"
-            param.f_end = True
+            param.want_run = False
         End If
 
 
