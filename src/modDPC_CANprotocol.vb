@@ -244,7 +244,7 @@ Public Module modDPC_CANprotocol
         A(0) = (servo_id And &H7F)
         A(1) = addr1
         A(2) = data1 And &HFF
-        A(3) = (data1 \ 256) And &HFF
+        A(3) = (data1 >> 8) And &HFF
         A(4) = &HC0
 
         Return A
