@@ -29,6 +29,8 @@ Public Module modIni
             s_value = buf.ToString
             If Mid$(s_value, 1, 10) = "<NOTHING>" & Chr(0) Then
                 s_value = s_default
+            Else
+                s_value = s_value.Split(vbNullChar)(0)
             End If
         End If
     End Sub
@@ -74,7 +76,9 @@ Public Module modIni
                               ByRef value As UInt64, ByVal v_default As UInt64)
         Dim str_value As String = value
         WriteRead_Value(fWrite, s_section, s_key, str_value, CStr(v_default))
-        value = Val(str_value)
+        If Not UInt64.TryParse(str_value, value) Then
+            value = Val(str_value)
+        End If
     End Sub
     Public Sub WriteRead_Value(ByVal fWrite As Boolean, ByVal s_section As String, ByVal s_key As String,
                                ByRef value As Long, ByVal v_default As Long)
@@ -111,7 +115,7 @@ Public Module modIni
             str_default = "Yes"
         End If
         WriteRead_Value(fWrite, s_section, s_key, str_value, str_default)
-        If str_value.ToUpper()(0) = "Y" Or str_value = "1" Then
+        If str_value.ToUpper().StartsWith("Y") Or str_value = "1" Then
             f = True
         Else
             f = False
