@@ -25,6 +25,7 @@ Module modLongMsg
             If xCMD("ZGFL", a_cmd) Then
                 ' The payload length sits in byte 12; for example a_cmd(12) = 5 gives 13 + 5 = 18.
                 Dim n_pos As Integer = 13
+                If a_cmd.Count < n_pos Then Return -1
                 Dim n_len As Integer = a_cmd(n_pos - 1)
                 Return n_pos + n_len
             End If
@@ -113,13 +114,13 @@ Module modLongMsg
                     ' length 4 ends at 10 + 3 + 4 = 17.
                     Dim n_item As Integer = v_info And &HF
                     For k = 0 To n_item - 1
-                        If Not i_pos < a_cmd.Count Then Return -999
+                        If Not i_pos + 1 < a_cmd.Count Then Return -999
                         Dim reg_addr As Integer = a_cmd(i_pos) + a_cmd(i_pos + 1) * 256
                         i_pos += 2
                         If Not i_pos < a_cmd.Count Then Return -999
                         Dim reg_len As Integer = a_cmd(i_pos)
                         i_pos += 1
-                        If Not i_pos < a_cmd.Count Then Return -999
+                        If reg_len > 0 AndAlso Not i_pos < a_cmd.Count Then Return -999
                         i_pos += reg_len
                     Next
                     Return i_pos
@@ -247,7 +248,7 @@ Module modLongMsg
                                         ' call_msg_1 tries at most one index from each run until a
                                         ' combination passes call_msg_2.
                                         Dim parsed As String = call_msg_1(S, "")
-                                        Return parsed
+                                        If parsed <> "" Then Return parsed
                                     End If
                                 End If
                             End If
