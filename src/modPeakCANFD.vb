@@ -29,12 +29,12 @@ Public Module modPeakCANFD
             ' A row with only the rate, such as "750,", splits into two parts, so it is flagged
             ' unusable below.
             s_n_list(2) = "750,"
-            s_n_list(3) = "500, 1, 13, 20, 87.5"
+            s_n_list(3) = "500, 1, 139, 20, 87.5"
             s_n_list(4) = "400, 1, 174, 25, 87.5"
-            s_n_list(5) = "250, 1, 139, 20, 87.5"
-            s_n_list(6) = "200, 1, 174, 25, 87.5"
+            s_n_list(5) = "250, 2, 139, 20, 87.5"
+            s_n_list(6) = "200, 2, 174, 25, 87.5"
             s_n_list(7) = "150,"
-            s_n_list(8) = "125, 1, 139, 20, 87.5"
+            s_n_list(8) = "125, 4, 139, 20, 87.5"
 
             s_d_list(0) = "1000, 5, 13, 2, 87.5"
             s_d_list(1) = "2000, 5, 6, 1, 87.5"
@@ -43,7 +43,7 @@ Public Module modPeakCANFD
             s_d_list(4) = "5000, 1, 13, 2, 87.5"
             s_d_list(5) = "6000,"
             s_d_list(6) = "7000,"
-            s_d_list(7) = "8000, 1, 6, 1, 87.5"
+            s_d_list(7) = "8000, 1, 8, 1, 90"
         End If
 
         If MHz = 60 Then
@@ -53,8 +53,8 @@ Public Module modPeakCANFD
             s_n_list(3) = "500, 1, 104, 15, 87.5"
             s_n_list(4) = "400, 1, 130, 19, 87.3"
             s_n_list(5) = "250, 1, 209, 30, 87.5"
-            s_n_list(6) = "200, 1, 130, 19, 87.3"
-            s_n_list(7) = "150, 1, 174, 25, 87.5"
+            s_n_list(6) = "200, 2, 130, 19, 87.3"
+            s_n_list(7) = "150, 2, 174, 25, 87.5"
             s_n_list(8) = "125, 2, 209, 30, 87.5"
 
             s_d_list(0) = "1000, 2, 25, 4, 86.7"
@@ -78,7 +78,7 @@ Public Module modPeakCANFD
             s_n_list(7) = "150, 1, 139, 20, 87.5"
             s_n_list(8) = "125, 1, 167, 24, 87.5"
 
-            s_d_list(0) = "1000, 1, 20, 30, 87.5"
+            s_d_list(0) = "1000, 1, 20, 3, 87.5"
             s_d_list(1) = "2000, 2, 4, 1, 83.3"
             s_d_list(2) = "3000, 1, 6, 1, 87.5"
             s_d_list(3) = "4000, 1, 4, 1, 83.3"

@@ -40,8 +40,10 @@ Public Class AdapterTests
                           End Sub, "106=" & protocol, "62=" & node, "50=7")
     End Sub
 
-    <Fact>
-    Public Sub Peak_ConnectsThroughItsWindow_AndItsScanFindsTheServo()
+    <Theory>
+    <InlineData(60)>
+    <InlineData(80)>
+    Public Sub Peak_ConnectsThroughItsWindow_AndItsScanFindsTheServo(clock_mhz As Integer)
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "peak-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(dir)
         Environment.SetEnvironmentVariable("SERVO", Adapter.ServoSettings(dir, "50=3", "62=22"))
@@ -51,7 +53,7 @@ Public Class AdapterTests
                    f.btnPeakCAN.PerformClick()
                    Dim p As frmPeakCAN = Global.CANservo_UI.My.MyProject.Forms.frmPeakCAN
                    UI.OnDialog(Of frmPeakBaudrate)(Sub(d)
-                                                       d.rb_60.Checked = True
+                                                       If clock_mhz = 80 Then d.rb_80.Checked = True Else d.rb_60.Checked = True
                                                        d.rb_500.Checked = True
                                                        d.rb_2M.Checked = True
                                                        d.btn_ok.PerformClick()
