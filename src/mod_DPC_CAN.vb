@@ -300,7 +300,7 @@ Public Module mod_DPC_CAN
             rx_buf_s &= " " & rsp_data(i).ToString("X2")
 
             'if the response was to the version, then log the ver value
-            If (f_got_version = False) And (rsp_data(i) = addr_dpc_can_ver) Then
+            If (f_got_version = False) And (rsp_data(i) = addr_dpc_can_ver) And (i + 2 < rsp_data.Length) Then
                 ' The first byte equal to addr_dpc_can_ver marks the version reply. The next byte
                 ' is the build and test byte, and the byte after it is the version times ten.
                 t_us_msb = CUInt(rsp_data(i + 1))
