@@ -272,7 +272,7 @@ Module mod_Servos_Test
                             For copy_index As Integer = 0 To 6
                                 R(copy_index) = D(offset + index + copy_index)
                             Next
-                            offset += 7
+                            offset += index + 7
                             Return R
                         End If
 
