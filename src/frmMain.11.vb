@@ -30,13 +30,13 @@ Partial Public Class frmMain
     ''' </summary>
     Sub Pot_Cali_Unlock()
         For Each key As Integer In {&H9C9C, &H9C51, &H9C85}
-            Write_Command(114, key)
+            Write_Command(ADDR_LOCK, key)
             delay_msec(10)
         Next
     End Sub
 
     Sub Pot_Cali_Command(code As Integer, msec As Integer)
-        Write_Command(112, code)
+        Write_Command(ADDR_SAVE, code)
         delay_msec(msec)
     End Sub
 
