@@ -23,13 +23,13 @@ Public Class frmPeakBaudrate
         For i = 0 To rb_normal.Count - 1
             ' A checked button that is hidden does not count, so a clock change can disable OK
             ' while an old rate stays checked.
-            If (Split(s_n_list(i), ",").Count >= 3 And rb_normal(i).Checked) Then
+            If (f_n_list(i) And rb_normal(i).Checked) Then
                 n_ok = True
                 Exit For
             End If
         Next
         For i = 0 To rb_data.Count - 1
-            If (Split(s_d_list(i), ",").Count >= 3 And rb_data(i).Checked) Then
+            If (f_d_list(i) And rb_data(i).Checked) Then
                 d_ok = True
                 Exit For
             End If
