@@ -14,7 +14,7 @@ Public Class frmShow1
     Public f_want_run As Boolean = False  ' user want to run
 
     Public v_last_echo As Integer = -1  'last monitor reg #198
-    Public v_echo As Integer = -1  'last monitor reg #198
+    Public v_echo As Integer = 0  'last monitor reg #198, no bits set until the first echo
     Public c_echo As Long = 0 'how many echo
     Public f_echo As Boolean = False ' flag to show new echo
     Public f_Emergency_stop As Boolean = False ' system is stop because emergency (initial when start)
@@ -60,7 +60,7 @@ Public Class frmShow1
     End Sub
     Sub Update_Screen()
         ' Bit 0 of the echo register means zero is set, and bit 1 means running. Because v_echo
-        ' starts at -1, both bits read as set until the first echo arrives.
+        ' starts at 0, neither bit reads as set until the first echo arrives.
         rf_zero_ok = ((v_echo And &H1) <> 0)  ' status from servo
         rf_running = ((v_echo And &H2) <> 0)
 

@@ -27,6 +27,36 @@ Public Class ParamWindowTests
     End Sub
 
     ''' <summary>
+    ''' Opens Show1 from the parameter window and gives it a valid config through its dialog.
+    ''' </summary>
+    Private Shared Function Show1(p As frmParam, reverse As Boolean) As frmShow1
+        p.btn_show1.PerformClick()
+        UI.OnDialog(Of frmShow1config)(Sub(d)
+                                           d.chk_reverse.Checked = reverse
+                                           d.num_ready_deg.Value = 30 : d.num_moving_deg.Value = 90
+                                           d.num_accel_spd.Value = 10 : d.num_mov_spd.Value = 20
+                                           d.num_max_speed_value.Value = 1000 : d.num_moving_step_deg.Value = 10
+                                           d.num_delay_ready.Value = 0 : d.num_delay_top.Value = 0
+                                           d.btn_ok.PerformClick()
+                                       End Sub)
+        p.xShow1Form.btn_config.PerformClick()
+        Return p.xShow1Form
+    End Function
+
+    ''' <summary>
+    ''' With no echo from the servo yet, zero is not known to be set, so Start stays disabled.
+    ''' </summary>
+    <Fact>
+    Public Sub Show1_BeforeAnyEcho_StartStaysDisabled()
+        Adapter.ParamWindow(Sub(f, p, a)
+                                Dim s As frmShow1 = Show1(p, False)
+                                UI.Pump(500)
+                                Assert.False(s.btn_start.Enabled)
+                                s.Close()
+                            End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Show1 on the servo's stream (12/24, then the echo 198 and the motor temperature 208, every
     ''' 100 ms), which Show1 resumes when it opens (32 = 0) after the scan has paused it. With
     ''' Reverse, the positions go out negated and read back as they were sent. The run time counts
@@ -37,17 +67,7 @@ Public Class ParamWindowTests
     <InlineData(True)>
     Public Sub Show1_ZeroStartCountsACycleOnTheServosStream_AndStopEndsIt(reverse As Boolean)
         Adapter.ParamWindow(Sub(f, p, a)
-                                p.btn_show1.PerformClick()
-                                Dim s As frmShow1 = p.xShow1Form
-                                UI.OnDialog(Of frmShow1config)(Sub(d)
-                                                                   d.chk_reverse.Checked = reverse
-                                                                   d.num_ready_deg.Value = 30 : d.num_moving_deg.Value = 90
-                                                                   d.num_accel_spd.Value = 10 : d.num_mov_spd.Value = 20
-                                                                   d.num_max_speed_value.Value = 1000 : d.num_moving_step_deg.Value = 10
-                                                                   d.num_delay_ready.Value = 0 : d.num_delay_top.Value = 0
-                                                                   d.btn_ok.PerformClick()
-                                                               End Sub)
-                                s.btn_config.PerformClick()
+                                Dim s As frmShow1 = Show1(p, reverse)
                                 Assert.True(UI.Pump(3000, Function() s.num_echo.Value = 0 AndAlso Math.Round(s.num_motor_temper.Value, 1) = 25))
                                 s.chk_enable_zero.Checked = True
                                 s.btn_zero.PerformClick()
