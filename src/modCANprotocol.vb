@@ -2593,7 +2593,7 @@ Public Module modCANprotocol
                 If appLen < 256 Then
                     Return Nothing
                 End If
-                If appLen < lenx - 32 Then
+                If appLen > lenx - 32 Then
                     Return Nothing
                 End If
                 Dim app() As Byte

@@ -19,15 +19,17 @@ Public Class FirmwareTests
 
     ''' <summary>
     ''' A .xhy image as fw_file_t reads it: the tag, "Y", the info block (here the image's first
-    ''' 32 bytes), the image's length and the image, then a SHA-256 of all that.
+    ''' 32 bytes), the image's length and the image, then slack bytes if any, then a SHA-256 of all
+    ''' that.
     ''' </summary>
-    Private Shared Function Xhy(f As frmMain, app() As Byte, Optional broken As Boolean = False) As Byte()
+    Private Shared Function Xhy(f As frmMain, app() As Byte, Optional broken As Boolean = False, Optional slack As Integer = 0) As Byte()
         ' The maker's name, as the main window's title shows it.
         Dim d As New List(Of Byte)(Text.Encoding.ASCII.GetBytes(f.Text.Split(" "c)(0) & "004Y"))
         d.AddRange({32, 0})
         d.AddRange(app.Take(32))
         d.AddRange(BitConverter.GetBytes(app.Length))
         d.AddRange(app)
+        d.AddRange(New Byte(slack - 1) {})
         Dim hash() As Byte = SHA256.Create().ComputeHash(d.ToArray())
         If broken Then hash(0) = hash(0) Xor CByte(1)
         d.AddRange(hash)
@@ -60,11 +62,18 @@ Public Class FirmwareTests
                     End Sub)
     End Sub
 
-    <Fact>
-    Public Sub ViaBootloader_ErasesWritesAndChecksTheImage()
+    ''' <summary>
+    ''' Slack between the image and the hash is covered by the hash and not written.
+    ''' </summary>
+    <Theory>
+    <InlineData(0)>
+    <InlineData(16)>
+    Public Sub ViaBootloader_ErasesWritesAndChecksTheImage(slack As Integer)
         Adapter.ParamWindow(Sub(f, p, a)
                         Dim app() As Byte = Firmware(3000)
-                        UI.OnFileDialog(p.opendialog_firmware_update, TempFile(Xhy(f, app), ".xhy"))
+                        UI.OnFileDialog(p.opendialog_firmware_update, TempFile(Xhy(f, app, slack:=slack), ".xhy"))
+                        ' A refused file shows a message box: closing it lets the checks below fail.
+                        UI.OnDialog(Of Form)(Sub(d) d.Close(), Function(d) d.GetType().Name = "MessageBoxForm" AndAlso Not p.IsDisposed)
                         p.btn_firmware_update_via_bootloader.PerformClick()
                         Dim log As String = UI.LogText()
                         Dim at As Integer = 0
