@@ -32,6 +32,9 @@ Public Class frmSetup1
         num_start_can_20b.Value = IDs_CAN_20B(0)
         num_end_can_20b.Value = IDs_CAN_20B(1)
 
+        num_start_servo_id.Value = IDs_CAN_Servo(0)
+        num_end_servo_id.Value = IDs_CAN_Servo(1)
+
         num_start_node_id.Value = IDs_CAN_Node(0)
         num_end_node_id.Value = IDs_CAN_Node(1)
 
@@ -57,6 +60,9 @@ Public Class frmSetup1
 
         IDs_CAN_20B(0) = CULng(num_start_can_20b.Value)
         IDs_CAN_20B(1) = CULng(num_end_can_20b.Value)
+
+        IDs_CAN_Servo(0) = CULng(num_start_servo_id.Value)
+        IDs_CAN_Servo(1) = CULng(num_end_servo_id.Value)
 
         IDs_CAN_Node(0) = CULng(num_start_node_id.Value)
         IDs_CAN_Node(1) = CULng(num_end_node_id.Value)

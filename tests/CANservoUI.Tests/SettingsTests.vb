@@ -43,15 +43,23 @@ Public Class SettingsTests
                              Dim s As frmSetup1 = Global.CANservo_UI.My.MyProject.Forms.frmSetup1
                              s.Show()
                              s.num_start_can_20a.Value = &H123
+                             s.num_start_servo_id.Value = &H12
                              s.numTerminal_ID.Value = &H1234
                              s.btn_ok.PerformClick()
                              IDs_CAN_20A(0) = 0
+                             IDs_CAN_Servo(0) = 0
                              ID_Upper_Terminal_CAN_ID = 0
                              f.Close()
                              f = UI.Main()
                              UI.Pump(3000, Function() f.text_setup.Text <> "")
                              Assert.Contains("CAN 2.0A: 0x123 ~", f.text_setup.Text)
                              Assert.Contains("Terminal: 0x12340000 ~", f.text_setup.Text)
+                             Assert.Contains("Servo ID: 0x00000012 ~", f.text_setup.Text)
+                             s = Global.CANservo_UI.My.MyProject.Forms.frmSetup1
+                             s.Show()
+                             Assert.Equal(CDec(&H12), s.num_start_servo_id.Value)
+                             Assert.StartsWith("0x00000012 ~", s.lbl_servo_id_range.Text)
+                             s.Close()
                          End Sub)
     End Sub
 End Class
